@@ -1,0 +1,20 @@
+using VelteMex.PrintHtml_NET;
+using VelteMex.ReportLayout_NET;
+using Xunit;
+
+// The wrappers reach the PmNetF stand-in (stubs/PmNetF), which refuses every licence key with -1.
+public class VelteMexTests
+{
+    [Fact]
+    public void PrintAndCreateHandBackTheLicenceRefusal()
+    {
+        Assert.Equal(-1, new PrintHtml().Print("page.html", "any key"));
+        Assert.Equal(-1, new ReportLayout().Create("any key"));
+    }
+
+    [Fact]
+    public void LayoutCallHandsBackZero()
+    {
+        Assert.Equal(0, new ReportLayout().AddTableCell("Item", 50, (int)ReportLayout.CELL_ALIGN.ALIGN_RIGHT, "Arial", 10, 1, 0, 1));
+    }
+}
