@@ -104,6 +104,30 @@ namespace OposPINPad_1_5_Lib
         public virtual extern int VerifyMAC([MarshalAs(UnmanagedType.BStr), In] string Message);
 
         /// <summary>
+        /// The properties the PIN-debit path sets before PIN entry and reads after it, and the
+        /// events it subscribes to. They belong to IOPOSPINPad.
+        /// </summary>
+        [DispId(17)]
+        public virtual extern bool DataEventEnabled { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] get; [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [param: In] set; }
+        [DispId(18)]
+        public virtual extern bool DeviceEnabled { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] get; [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [param: In] set; }
+        [DispId(50)]
+        public virtual extern string AccountNumber { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        [DispId(51)]
+        public virtual extern string AdditionalSecurityInformation { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(52)]
+        public virtual extern decimal Amount { [return: MarshalAs(UnmanagedType.Currency)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] get; [param: In, MarshalAs(UnmanagedType.Currency)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] set; }
+        [DispId(60)]
+        public virtual extern string EncryptedPIN { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(71)]
+        public virtual extern int TransactionType { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] get; [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [param: In] set; }
+
+        public virtual extern event _IOPOSPINPadEvents_DataEventEventHandler DataEvent;
+        public virtual extern event _IOPOSPINPadEvents_DirectIOEventEventHandler DirectIOEvent;
+        public virtual extern event _IOPOSPINPadEvents_ErrorEventEventHandler ErrorEvent;
+        public virtual extern event _IOPOSPINPadEvents_StatusUpdateEventEventHandler StatusUpdateEvent;
+
+        /// <summary>
         /// Explicit IOPOSPINPad14 implementations have no DispId. They bind through the interface's
         /// own vtable layout, which is why declaration order in that interface must not change.
         /// </summary>

@@ -9,6 +9,7 @@ using System.Runtime.InteropServices;
 using System.Net;
 using System.Net.Sockets;
 using OposPINPad_1_5_Lib;
+using AuthorizingControl;
 
 namespace SY058CCC
 {
@@ -601,6 +602,75 @@ namespace SY058CCC
         private void closePad()
         {            
             OposPinPad.Close();
+        }
+
+        /// <summary>
+        /// A card reader types the track text into the card box and ends it with Enter. Every key
+        /// is kept in t_data. At the Enter a credit entry is checked for a swipe, which leaves open
+        /// only the fields a swipe still needs, and a debit swipe starts PIN entry on the pad.
+        /// </summary>
+        private void txtCardNumber_KeyPress(object sender, KeyPressEventArgs e)
+        {
+            t_data += e.KeyChar.ToString();
+
+            if (e.KeyChar == '\r' && txtCardNumber.Text.Length >= 2)
+            {
+                if (optCredit.Checked)
+                {
+                    if (isSwipeFun())
+                    {
+                        disablePartialFields();
+                    }
+                }
+                else
+                {
+                    trackdata = txtCardNumber.Text.Split(';');
+                    if (trackdata.Length == 2)
+                    {
+                        openPinPad(trackdata[1].TrimEnd('?'));
+                    }
+                    else
+                    {
+                        DisplayMessage("Debit card number was not entered properly. Please swipe the debit card again. Code: 723049");
+                    }
+                }
+            }
+        }
+
+        /// <summary>
+        /// Claims the PIN pad and asks for the PIN of a debit swipe. The pad answers through
+        /// OposPinPad_DataEvent, whose status 1 sends the debit request, or OposPinPad_ErrorEvent.
+        /// The PIN block is DUKPT: its key serial number comes back in AdditionalSecurityInformation.
+        /// </summary>
+        private void openPinPad(string track2)
+        {
+            try
+            {
+                if (OposPinPad != null)
+                {
+                    closePad();
+                }
+                OposPinPad = new OPOSPINPadClass();
+                OposPinPad.DataEvent += new _IOPOSPINPadEvents_DataEventEventHandler(OposPinPad_DataEvent);
+                OposPinPad.ErrorEvent += new _IOPOSPINPadEvents_ErrorEventEventHandler(OposPinPad_ErrorEvent);
+                // "PINPad" is the logical device name the pad is configured under.
+                if (OposPinPad.Open("PINPad") != 0 || OposPinPad.ClaimDevice(1000) != 0)
+                {
+                    DisplayMessage("The pinpad could not be opened.");
+                    return;
+                }
+                OposPinPad.DeviceEnabled = true;
+                OposPinPad.DataEventEnabled = true;
+                OposPinPad.AccountNumber = track2.Split('=')[0];
+                OposPinPad.Amount = Convert.ToDecimal(strAmount);
+                OposPinPad.TransactionType = 1; // debit
+                OposPinPad.BeginEFTTransaction("DUKPT", 1);
+                OposPinPad.EnablePINEntry();
+            }
+            catch (Exception ex)
+            {
+                DisplayMessage("The pinpad could not be started. " + ex.Message);
+            }
         }
 
         private void optCredit_Click(object sender, EventArgs e)

@@ -34,7 +34,7 @@ namespace SY058CCC
             {
                 // A new client is built for every request, so each call carries no state from
                 // earlier calls.
-                SY058SPS.PaymentGatewayClient objSPS = new SY058SPS.PaymentGatewayClient();
+                SY058SPS.SY058SPS objSPS = new SY058SPS.SY058SPS();
 
                 // Upper-casing makes the match case-insensitive, so "bankcard_sale" and
                 // "BANKCARD_SALE" both reach the same branch. A null type throws here and ends up

@@ -576,6 +576,139 @@ namespace SY058CCC
             this.txtTrackData.Focus();
         }
 
+        /// <summary>
+        /// The reader types the track text into the box and ends it with Enter. Every key is kept
+        /// in t_data. At the Enter the text counts as a swipe when it starts with "%B" and holds
+        /// three '^' fields, and trackdata keeps its ';'-separated tracks for a debit request.
+        /// </summary>
+        private void txtTrackData_KeyPress(object sender, KeyPressEventArgs e)
+        {
+            this.t_data += e.KeyChar.ToString();
+
+            if (e.KeyChar == '\r')
+            {
+                string text = this.txtTrackData.Text;
+                this.isSwipe = text.StartsWith("%B") && text.Split('^').Length == 3;
+                this.trackdata = text.Split(';');
+            }
+        }
+
+        /// <summary>
+        /// Checks the typed last 4 digits against the track when the host requires them. A credit
+        /// card is then authorized behind the progress window and the reply fills the result
+        /// properties; a debit card starts PIN entry, and OposPinPad_DataEvent sends it.
+        /// </summary>
+        private void btnAuthorize_Click(object sender, EventArgs e)
+        {
+            if (!this.isSwipe)
+            {
+                DisplayMessage("Card was not swiped properly. Please swipe the card again.");
+                return;
+            }
+
+            // "%B1234567890123456^NAME^2704..." gives "3456", the card number and "2704" (YYMM).
+            string[] track = this.t_data.Split('^');
+            string last4 = this.t_data.Substring(this.t_data.IndexOf("^") - 4, 4);
+            string expDate = track[2].Substring(0, 4);
+
+            if (this.Last4Required == 1 && last4 != this.txtLast4Digits.Text)
+            {
+                DisplayMessage("Process failed" + System.Environment.NewLine + "The Last 4 digits did not match");
+                return;
+            }
+
+            if (this.optCredit.Checked == false)
+            {
+                if (this.trackdata.Length == 2)
+                    this.openPinPad(this.trackdata[1]);
+                else
+                    DisplayMessage("Debit card number was not entered properly. Please swipe the debit card again. Code: 723049");
+                return;
+            }
+
+            AuthorizingWindow frmAuthorizing = new AuthorizingWindow();
+            frmAuthorizing.CONTINOUS_PROGRESS = true;
+            frmAuthorizing.SET_WORKER_METHOD = new DoWorkEventHandler(bw_Dowork);
+            frmAuthorizing.TimeOut = this.iTimeOut;
+            frmAuthorizing.START_WORK();
+            frmAuthorizing.ShowDialog();
+            string[] arrServiceRes = this.arrRetVal;
+
+            string remoteServerNameException = "The remote name could not be resolved: 'www.sagepayments.net'";
+            string inetRequiredException = "Unable to connect to the remote server";
+
+            if (arrServiceRes.Length == 1)
+            {
+                if (arrServiceRes[0] == remoteServerNameException || arrServiceRes[0] == inetRequiredException)
+                    this.internetResponse("723005");
+            }
+
+            if (arrServiceRes.Length > 1)
+            {
+                // Reply layout: approval, code, message, front end, CVV, AVS, risk, reference and
+                // order number.
+                this.PvxApprovalIndicator = arrServiceRes[0];
+                this.PvxSPS_Code = arrServiceRes[1];
+                this.PvxSPS_Message = arrServiceRes[2];
+                this.PvxFrontEndIndicator = arrServiceRes[3];
+                this.PvxCVVIndicator = arrServiceRes[4];
+                this.PvxAVSIndicator = arrServiceRes[5];
+                this.PvxRiskIndicator = arrServiceRes[6];
+                this.PvxSPS_Reference = arrServiceRes[7];
+                this.PvxSPS_OrderNumber = arrServiceRes[8];
+                this.Last4Digit = last4;
+                this.ExpireDate = expDate.Substring(2, 2) + expDate.Substring(0, 2);
+
+                DataLogicLayer lyrCodeException = new DataLogicLayer();
+                this.ErrorMessage = lyrCodeException.ResponseErrorMessage(arrServiceRes[1]);
+
+                if (arrServiceRes[0].ToString().ToUpper() == "E")
+                    this.declinedResponse(arrServiceRes[1]);
+                else if (arrServiceRes[0].ToString() == "X")
+                    this.declinedResponse(arrServiceRes[1]);
+                else if (arrServiceRes[0].ToString() == "A")
+                    this.approvalResponse(arrServiceRes[1], this.ExpireDate, track[0].Substring(track[0].IndexOf("%B") + 2));
+                else
+                    custom_messagebox.Show(this.ErrorMessage, arrServiceRes[1]);
+
+                this.txtLast4Digits.Text = "";
+            }
+        }
+
+        /// <summary>
+        /// Claims the PIN pad and asks for the PIN of a debit swipe; track2 is "number=date...".
+        /// The pad answers through OposPinPad_DataEvent or OposPinPad_ErrorEvent.
+        /// </summary>
+        private void openPinPad(string track2)
+        {
+            try
+            {
+                if (this.OposPinPad != null)
+                    this.OposPinPad.Close();
+
+                this.OposPinPad = new OPOSPINPadClass();
+                this.OposPinPad.DataEvent += new _IOPOSPINPadEvents_DataEventEventHandler(OposPinPad_DataEvent);
+                this.OposPinPad.ErrorEvent += new _IOPOSPINPadEvents_ErrorEventEventHandler(OposPinPad_ErrorEvent);
+                // "PINPad" is the logical device name the pad is configured under.
+                if (this.OposPinPad.Open("PINPad") != 0 || this.OposPinPad.ClaimDevice(1000) != 0)
+                {
+                    DisplayMessage("The pinpad could not be opened.");
+                    return;
+                }
+                this.OposPinPad.DeviceEnabled = true;
+                this.OposPinPad.DataEventEnabled = true;
+                this.OposPinPad.AccountNumber = track2.Split('=')[0];
+                this.OposPinPad.Amount = Convert.ToDecimal(strAmount);
+                this.OposPinPad.TransactionType = 1; // debit
+                this.OposPinPad.BeginEFTTransaction("DUKPT", 1);
+                this.OposPinPad.EnablePINEntry();
+            }
+            catch (Exception ex)
+            {
+                DisplayMessage("The pinpad could not be started. " + ex.Message);
+            }
+        }
+
         private void txtLast4Digits_KeyPress(object sender, KeyPressEventArgs e)
         {
             TextBox txtCardLast4 = (TextBox)sender;
