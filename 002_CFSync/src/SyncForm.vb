@@ -81,6 +81,8 @@ Partial Public Class SyncForm
     End Sub
 
     Private Sub SyncForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Application.Exit raises Closing again on the open forms (on Mono with no re-entry guard), so the handler runs once.
+        RemoveHandler MyBase.Closing, AddressOf SyncForm_Closing
         Application.Exit()
     End Sub
 
