@@ -1,0 +1,22 @@
+Imports System.Data.SqlServerCe
+
+''' <summary>
+''' Access to the company list (BLL.Schemas.SY_Company). Its caller only constructs it; no member
+''' of it is called anywhere yet.
+''' </summary>
+Public Class SYCompanyDB
+    Private _con As SqlCeConnection
+    Private _COMPANY As String
+    Private SEP As String = ""
+
+    Public Sub New(ByRef myCon As SqlCeConnection, ByVal COMPANY As String)
+        _con = myCon
+        _COMPANY = COMPANY
+        If _COMPANY = "" Then
+            SEP = SEP_EMPTY
+        Else
+            SEP = SEP_HYPHEN
+        End If
+    End Sub
+
+End Class
