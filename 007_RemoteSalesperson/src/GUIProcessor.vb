@@ -287,8 +287,8 @@ Inherits System.Windows.Forms.Form
             RemoteSalesperson.Main.ClosedByGUI = False
         End Try
     End Sub
-    Private Sub GUIProcessor_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' The host form hides itself whenever it is activated. Application.Run keeps it as the
+    Private Sub GUIProcessor_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
+        ' The host form hides itself whenever it is shown or activated. Application.Run keeps it as the
         ' main form while only the child screens are visible.
         Me.Hide()
     End Sub

@@ -21,7 +21,7 @@ Module Main
     ''' Suffix on every local table name. Changing it means tables already created are no longer
     ''' found.
     ''' </summary>
-    Public Const TBL_POFIX As String = "_PRIRONIA"
+    Public Const TBL_POFIX As String = "_HTMS"
 
     Public Const DEFAULT_DIVISION As String = "00" ' default division code for ar setup
 
@@ -98,11 +98,11 @@ Module Main
         On Error Resume Next
         ' The detail table is dropped before the header table. The header table's presence is what
         ' Load checks to resume an order.
-        If BLLDB.BLLDB.general.TableExists(COMPANY & Main.SEP & "tmpSO_SalesOrderDetail" & Main.TBL_POFIX, LibraryMaster.Database.dbConnection) Then
-            BLLDB.BLLDB.general.dropTable(LibraryMaster.Database.dbConnection, COMPANY & Main.SEP & "tmpSO_SalesOrderDetail" & Main.TBL_POFIX)
+        If BLLDB.BLLDB.general.TableExists(COMPANY & SEP & "tmpSO_SalesOrderDetail" & TBL_POFIX, LibraryMaster.Database.dbConnection) Then
+            BLLDB.BLLDB.general.dropTable(LibraryMaster.Database.dbConnection, COMPANY & SEP & "tmpSO_SalesOrderDetail" & TBL_POFIX)
         End If
-        If BLLDB.BLLDB.general.TableExists(COMPANY & Main.SEP & "tmpSO_SalesOrderHeader" & Main.TBL_POFIX, LibraryMaster.Database.dbConnection) Then
-            BLLDB.BLLDB.general.dropTable(LibraryMaster.Database.dbConnection, COMPANY & Main.SEP & "tmpSO_SalesOrderHeader" & Main.TBL_POFIX)
+        If BLLDB.BLLDB.general.TableExists(COMPANY & SEP & "tmpSO_SalesOrderHeader" & TBL_POFIX, LibraryMaster.Database.dbConnection) Then
+            BLLDB.BLLDB.general.dropTable(LibraryMaster.Database.dbConnection, COMPANY & SEP & "tmpSO_SalesOrderHeader" & TBL_POFIX)
         End If
 
         LibraryMaster.Database.CloseDatabase()
@@ -112,6 +112,9 @@ Module Main
         SOOptionsDB = Nothing
         IMOptionsDB = Nothing
         DivisionDB = Nothing
+        ' Application.Exit closes the remaining screens; their Closing handlers must not start
+        ' CloseApp again.
+        ClosedByGUI = True
         Application.Exit()
     End Sub
 

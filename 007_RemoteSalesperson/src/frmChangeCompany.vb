@@ -84,6 +84,17 @@ Public Class frmChangeCompany
         GUI.closeChangeCompany()
     End Sub
 
+    Private Sub frmChangeCompany_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Closed by the user, it does what closeChangeCompany does after Cancel: the screen is not
+        ' reused, and at startup the application ends.
+        If Not ClosedByGUI Then
+            GUI.ChangeCompany = Nothing
+            If Not GUI.openChangeCompanyfrmMenu Then
+                CloseApp()
+            End If
+        End If
+    End Sub
+
     Private Sub txtNewCompany_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNewCompany.GotFocus
         ' Opening the keyboard raises EnabledChanged, which moves the buttons.
         iplSIP.Enabled = True

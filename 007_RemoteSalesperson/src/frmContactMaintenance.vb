@@ -36,10 +36,17 @@ Public Class frmContactMaintenance
 
 #End Region
 
+    Public Sub New(ByVal myCustomer As BLL.Schemas.AR_Customer.AR_CustomerDataSetRow)
+        MyBase.New()
+        InitializeComponent()
+        customer = myCustomer
+        ContactDatabase = New BLLDB.BLLDB.ContactDB(LibraryMaster.Database.dbConnection, COMPANY)
+    End Sub
+
     Private Sub InitContactLookup()
         With frmContactLookup
 
-            .DbTableName = COMPANY + SEP + "AR_CustomerContact_PRIRONIA"
+            .DbTableName = COMPANY + SEP + "AR_CustomerContact_HTMS"
             .DbColumnName1 = "ContactCode"
             .DbColumnName2 = "ContactName"
 
@@ -403,7 +410,7 @@ Public Class frmContactMaintenance
             .CustomerNo = customer.CustomerNo
             ' Built from the division, then the customer number at width 7 and the contact code at
             ' width 10, both filled with spaces by Pad.
-            .AAAAAAAAAAAAAAAAAAA = customer.ARDivisionNo & BLLDB.BLLDB.general.Pad(customer.CustomerNo, 7, BLLDB.BLLDB.general.PadLocation.Right, " ") & BLLDB.BLLDB.general.Pad(contactCode, 10, BLLDB.BLLDB.general.PadLocation.Right, " ")
+            .AAAAAAAAAAAAAAAAAAA = customer.ARDivisionNo & BLLDB.BLLDB.general.Pad(customer.CustomerNo, 7, BLLDB.BLLDB.general.PadLocation.epadright, " ") & BLLDB.BLLDB.general.Pad(contactCode, 10, BLLDB.BLLDB.general.PadLocation.epadright, " ")
         End With
         'make sure this is unchecked
         chkPrimary.Checked = False
@@ -412,14 +419,22 @@ Public Class frmContactMaintenance
 
     End Sub
 
-    Private Sub frmContactMaintenance_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmContactMaintenance_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Form_Clean()
         frmContactLookup = Nothing
         Contact = Nothing
         ContactDatabase = Nothing
     End Sub
 
-    Private Sub frmContactMaintenance_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmContactMaintenance_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' Closed by the user, the screen is not reused: the next customer's Contacts builds a new
+        ' one, as after OK.
+        If Not ClosedByGUI Then
+            GUI.Contact = Nothing
+        End If
+    End Sub
+
+    Private Sub frmContactMaintenance_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _loading = True
         pnlMiddle.Dock = DockStyle.Fill
         ' Heights are saved before the input panel can shrink the panels; the resize code uses
@@ -553,9 +568,10 @@ Public Class frmContactMaintenance
                 formStateHandler(_formState)
             Else
                 MsgBox(BLLDB.BLLDB.general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
-                ' Only the row is reverted. The typed values and the edit state stay, so the user
-                ' can correct them and accept again.
-                Contact.RejectChanges()
+                ' Only a stored row is reverted (rejecting a new row would take it out of its
+                ' table). The typed values and the edit state stay, so the user can correct them
+                ' and accept again.
+                If Contact.RowState <> DataRowState.Added Then Contact.RejectChanges()
 
             End If
         Catch ex As Exception

@@ -47,9 +47,17 @@ Public Class frmCustomerView
     Dim _temp() As String
     Private SaveChangeCalled As Boolean
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        customerDB = New BLLDB.BLLDB.CustomerDB(dbConnection, COMPANY)
+        _memoDB = New BLLDB.BLLDB.MemoDB(dbConnection, COMPANY)
+        OrderHistoryDB = New BLLDB.BLLDB.OrderHistoryDB(dbConnection, COMPANY)
+    End Sub
+
     Private Sub InitCustomerLookup()
         With frmCstLookup
-            .DbTableName = COMPANY & SEP & "AR_Customer_PRIRONIA"
+            .DbTableName = COMPANY & SEP & "AR_Customer_HTMS"
             .DbColumnName1 = "AAAAAAAAA"
 
             ' With division rights the division gets its own column. By-name mode only moves
@@ -824,7 +832,7 @@ Public Class frmCustomerView
             orderListDB = New BLLDB.BLLDB.OrderListDB(dbConnection, COMPANY)
             ' The temporary header table is created on first use. The new order is saved there
             ' before the order entry screen opens.
-            If general.TableExists(COMPANY & SEP & "tmpSO_SalesOrderHeader_PRIRONIA", dbConnection) = False Then
+            If general.TableExists(COMPANY & SEP & "tmpSO_SalesOrderHeader_HTMS", dbConnection) = False Then
                 orderListDB.createTempSOHeaderTable()
             End If
             orderListRow = orderListDB.NewSalesOrder(Customer, newOrder)
@@ -878,8 +886,9 @@ Public Class frmCustomerView
                 formStateHandler(_formState)
             Else
                 MsgBox(general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
-                ' Failed validation rolls the row back, but the typed text stays on screen.
-                CType(Customer, DataRow).RejectChanges()
+                ' Failed validation rolls a stored row back, but the typed text stays on screen. A
+                ' new row is kept as it is: rejecting it would take it out of its table.
+                If CType(Customer, DataRow).RowState <> DataRowState.Added Then CType(Customer, DataRow).RejectChanges()
             End If
         Catch ex As Exception
             MsgBox(ex.Message, 16, "Error")
@@ -1041,7 +1050,7 @@ Public Class frmCustomerView
 
     Private Sub initContactLookup()
         With frmContactLookup
-            .DbTableName = COMPANY & SEP & "AR_CustomerContact_PRIRONIA"
+            .DbTableName = COMPANY & SEP & "AR_CustomerContact_HTMS"
             .DbColumnName1 = "ContactCode"
             .DbColumnName2 = "ContactName"
             ' Quotes are doubled by ConvertSingleQuote before the keys go into the SQL text. The

@@ -1,5 +1,5 @@
-Imports BLLDB = BLLDB.BLLDB
-Imports BLL = BLL.Schemas
+Imports BLLDB
+Imports BLL
 Imports LibraryMaster
 Public Class frmInventory
     Private _browseBtnHit As Boolean = False 'determine whether user hit the record browsing buttons
@@ -7,18 +7,18 @@ Public Class frmInventory
     Private LookupByName As Boolean 'indicate whether the lookup lists items by description
 
     Dim frmItemLookup As LibraryMaster.PageLookup = Nothing
-    Dim _ItemDB As BLLDB.CIITEMDB = Nothing
-    Dim _Item As BLL.CI_Item.CI_ItemDataSetRow = Nothing
-    Dim _WareHouseDb As BLLDB.ItemWareHouseDB = Nothing
-    Dim _WareHouseOptionDb As BLLDB.IM0OptionsDB = Nothing
-    Dim _Warehouse As BLL.IM_ItemWarehouse.IM2ItemWarehouseDataDataTable = Nothing
+    Dim _ItemDB As BLLDB.BLLDB.CIITEMDB = Nothing
+    Dim _Item As BLL.Schemas.CI_Item.CI_ItemDataSetRow = Nothing
+    Dim _WareHouseDb As BLLDB.BLLDB.ItemWareHouseDB = Nothing
+    Dim _WareHouseOptionDb As BLLDB.BLLDB.IM0OptionsDB = Nothing
+    Dim _Warehouse As BLL.Schemas.IM_ItemWarehouse.IM2ItemWarehouseDataDataTable = Nothing
     Private _IncludePOOrWOInQtyAvailable As String = ""
     Private _state As modGeneral.formState
 
     Public Sub New()
-        _ItemDB = New BLLDB.CIITEMDB(dbConnection, COMPANY)
-        _WareHouseDb = New BLLDB.ItemWareHouseDB(dbConnection, COMPANY)
-        _WareHouseOptionDb = New BLLDB.IM0OptionsDB(dbConnection, COMPANY)
+        _ItemDB = New BLLDB.BLLDB.CIITEMDB(dbConnection, COMPANY)
+        _WareHouseDb = New BLLDB.BLLDB.ItemWareHouseDB(dbConnection, COMPANY)
+        _WareHouseOptionDb = New BLLDB.BLLDB.IM0OptionsDB(dbConnection, COMPANY)
         ' Read once at construction. Later option changes need a new form.
         _IncludePOOrWOInQtyAvailable = Main.IMOptionsDB.IncludePOOrWOInQtyAvailable 'bug 2247 
 
@@ -154,8 +154,8 @@ Public Class frmInventory
         End Try
     End Sub
 
-    Private Sub LoadItem(ByVal Item As BLL.CI_Item.CI_ItemDataSetRow)
-        Dim theItem As BLL.CI_Item.CI_ItemDataSetRow
+    Private Sub LoadItem(ByVal Item As BLL.Schemas.CI_Item.CI_ItemDataSetRow)
+        Dim theItem As BLL.Schemas.CI_Item.CI_ItemDataSetRow
 
         Try
             theItem = Item
@@ -367,9 +367,9 @@ Public Class frmInventory
     Private Sub mnuChangeCompany_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeCompany.Click
         Try
             'bug 3299
-            Dim _SPCompanyInfoDb As New BLLDB.SP_CompanyInfoDB(dbConnection, COMPANY)
+            Dim _SPCompanyInfoDb As New BLLDB.BLLDB.SP_CompanyInfoDB(dbConnection, COMPANY)
             ' The change company screen receives the current company's info row.
-            Dim _SPCompanyInfo As BLL.SP_CompanyInfo.SP_CompanyInfoRow = _SPCompanyInfoDb.GetSPCompanyInfo
+            Dim _SPCompanyInfo As BLL.Schemas.SP_CompanyInfo.SP_CompanyInfoRow = _SPCompanyInfoDb.GetSPCompanyInfo
 
             Main.GUI.showChangeCompany(_SPCompanyInfo, True)
 

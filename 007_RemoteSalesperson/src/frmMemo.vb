@@ -213,7 +213,7 @@ Public Class frmMemo
 
 
             With frmMemoLookup
-                .DbTableName = COMPANY & SEP & "AR_CustomerMemo_PRIRONIA"
+                .DbTableName = COMPANY & SEP & "AR_CustomerMemo_HTMS"
                 .DbColumnName1 = "MemoCode"
                 .DbColumnName2 = "MemoDesc"
                 .DbColumnName3 = "MemoDate"
@@ -626,7 +626,7 @@ Public Class frmMemo
             ' Key from division, customer number padded with spaces toward 7 characters, memo code
             ' padded toward 10, then SeqNo. Division "01", customer "ABC" and code "NOTE" give
             ' "01" & "ABC    " & "NOTE      " & SeqNo.
-            .AAAAAAAAAAAAAAAAAAAAAAAAA = .ARDivisionNo & general.Pad(.CustomerNo, 7, general.PadLocation.Right, " ") & general.Pad(MemoCode, 10, general.PadLocation.Right, " ") & .SeqNo
+            .AAAAAAAAAAAAAAAAAAAAAAAAA = .ARDivisionNo & general.Pad(.CustomerNo, 7, general.PadLocation.epadright, " ") & general.Pad(MemoCode, 10, general.PadLocation.epadright, " ") & .SeqNo
         End With
 
         _formState = 8

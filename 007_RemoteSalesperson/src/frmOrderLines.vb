@@ -62,6 +62,22 @@ Public Class frmOrderLines
     ''' only while this is set.
     ''' </summary>
     Public formActivate As Boolean
+    Public Sub New(ByVal SOLine As Schemas.SO_SalesOrderDetail.SO_SalesOrderDetailRow, ByVal SOHeader As Schemas.SO_SalesOrderHeader.SO_SalesOrderHeaderRow)
+        MyBase.New()
+        InitializeComponent()
+
+        ' The designer's type list is in the order of the itemType values and gives the captions.
+        ReDim ItemTypes(cboType.Items.Count - 1)
+        cboType.Items.CopyTo(ItemTypes, 0)
+        errs = New Collection
+        ' The order being entered lives in the temporary order tables.
+        tempTable = True
+        _OrderLinesDB = New BLLDB.BLLDB.OrderLinesDB(LibraryMaster.Database.dbConnection, COMPANY)
+        _CIItemDB = New BLLDB.BLLDB.CIITEMDB(LibraryMaster.Database.dbConnection, COMPANY)
+        _SOHeaderDB = New BLLDB.BLLDB.OrderListDB(LibraryMaster.Database.dbConnection, COMPANY)
+        _ShippingDB = New BLLDB.BLLDB.ShippingDB(LibraryMaster.Database.dbConnection, COMPANY)
+        SetOrderHeaderDetail(SOLine, SOHeader)
+    End Sub
 #Region "Selection of Item type functions"
     ''' <summary>
     ''' Turns the combo text into the ItemType code used in the lookup filter. Both comment types
@@ -621,6 +637,8 @@ Public Class frmOrderLines
         iplSIP.Enabled = False
 
         Me.MinimizeBox = False 'remove minimize box
+        ' Under Mono a form without a control box loses the menu's height from its client area.
+        Me.ClientSize = New System.Drawing.Size(240, 268)
         ' The type list must be filled before cboType.Text is set, so the text can match a list
         ' entry.
         loadItemType()
@@ -1224,7 +1242,7 @@ Public Class frmOrderLines
         End If
         With frmItemLookup
             'Set the Database info to be used by Lookup.
-            .DbTableName = COMPANY & SEP & "CI_Item_PRIRONIA"
+            .DbTableName = COMPANY & SEP & "CI_Item_HTMS"
             .DbColumnName1 = "ItemCode"
             .DbColumnName2 = "ItemCodeDesc"
             'Set the TextBox control the Lookup will search to
@@ -1607,7 +1625,7 @@ Public Class frmOrderLines
                 If frmWhseLookup Is Nothing Then frmWhseLookup = New Lookup
                 With frmWhseLookup
                     'Set the Database info to be used by Lookup.
-                    .DbTableName = COMPANY & SEP & "IM_ItemWarehouse_PRIRONIA"
+                    .DbTableName = COMPANY & SEP & "IM_ItemWarehouse_HTMS"
                     .DbColumnName1 = "WhseCode"
                     .DbColumnName2 = "ItemNumber"
                     'Set the TextBox control the Lookup will search to

@@ -13,7 +13,7 @@ Public Class frmPrice
     Private _CustomerDB As CustomerDB = Nothing
     Private _Customer As BLL.Schemas.AR_Customer.AR_CustomerDataSetRow = Nothing
     Private _PriceLevel As String = ""
-    Private FoundType As general.eDiscountType = general.eDiscountType.Standard
+    Private FoundType As general.eDiscountType = general.eDiscountType.unknown
 #End Region
 
 #Region " Constructor "
@@ -163,7 +163,7 @@ Public Class frmPrice
     ''' </summary>
     Private Sub loadPriceHeader()
         Select Case FoundType
-            Case general.eDiscountType.Customer
+            Case general.eDiscountType.eItemAndCustomer
                 lblPriceCode.Text = "Customer"
                 txtPriceCode.Text = _Price.CustomerNo
                 ' Users with the Division right see the customer as division-customer.
@@ -172,7 +172,7 @@ Public Class frmPrice
                 End If
                 lblCustomerPL.Text = "Item"
                 txtPriceLevel.Text = _Price.ItemCode
-            Case general.eDiscountType.Item
+            Case general.eDiscountType.eItemCustomerPriceLevel
                 lblPriceCode.Text = "Item"
                 txtPriceCode.Text = _Price.ItemCode
                 lblCustomerPL.Text = "Price Level"
@@ -180,7 +180,7 @@ Public Class frmPrice
                 If (_PriceLevel = "") Then
                     lblCustomerPL.Text = lblCustomerPL.Text & "(Standard)"
                 End If
-            Case general.eDiscountType.PriceCode
+            Case general.eDiscountType.eItemPriceCodePriceLevel
                 lblPriceCode.Text = "Price Code"
                 txtPriceCode.Text = _Price.PriceCode
                 lblCustomerPL.Text = "Price Level"
@@ -188,13 +188,13 @@ Public Class frmPrice
                 If (_PriceLevel = "") Then
                     lblCustomerPL.Text = lblCustomerPL.Text & "(Standard)"
                 End If
-            Case general.eDiscountType.Special
+            Case general.eDiscountType.eItemPriceCode
                 lblPriceCode.Text = "Item"
                 ' For Special, the item comes from the item row, not the price record.
                 txtPriceCode.Text = _Item.ItemCode
                 lblCustomerPL.Text = "Price Code"
                 txtPriceLevel.Text = _Price.PriceCode
-            Case general.eDiscountType.Standard
+            Case general.eDiscountType.unknown
                 lblPriceCode.Text = "Item"
                 txtPriceCode.Text = _Price.ItemCode
                 lblCustomerPL.Text = "Standard Pricing"

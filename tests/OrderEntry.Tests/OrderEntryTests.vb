@@ -1,0 +1,169 @@
+Imports System.Reflection
+Imports LibraryMaster.Database
+Imports RemoteSalesperson
+
+''' <summary>
+''' Order entry as the program joins its screens: GUIProcessor opens them and the tests press their
+''' buttons and fill their boxes, on the device database of BLLDB.Tests (run under Xvfb).
+''' </summary>
+Public Class OrderEntryTests
+    Inherits DeviceDatabase
+    Implements IDisposable
+
+    ' Module Main is Friend in the program; its GUI and ClosedByGUI are set as Sub Main and the GUI do.
+    Private Shared ReadOnly MainModule As Type = GetType(GUIProcessor).Assembly.GetType("RemoteSalesperson.Main")
+
+    Public Sub New()
+        Exec("CREATE TABLE AR_Divisions_HTMS(AA nvarchar(2) PRIMARY KEY, ARDivisionDesc nvarchar(30), ARDivisionNo nvarchar(2), Modified bit)")
+        Exec("INSERT INTO AR_Divisions_HTMS VALUES ('01', 'Wholesale', '01', 0)")
+        Dim companyDB As New SP_CompanyInfoDB(Con, "")
+        companyDB.createSPTable()
+        Dim company As SP_CompanyInfo.SP_CompanyInfoRow = companyDB.NewSPCompanyInfo()
+        company.CompanyCode = "ABC"
+        company.ModuleCode = "S/P"
+        companyDB.Save(company)
+    End Sub
+
+    Private Function StartProgram() As GUIProcessor
+        Dim gui As New GUIProcessor
+        MainModule.GetField("GUI").SetValue(Nothing, gui)
+        Return gui
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal form As Form, ByVal name As String) As T
+        Return CType(form.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Raises LostFocus, as leaving the box does.</summary>
+    Private Shared Sub Leave(ByVal box As Control)
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Presses New on order entry; once the modal order lines screen is up, fills it and presses
+    ''' its Accept.
+    ''' </summary>
+    Private Shared Sub AddLine(ByVal gui As GUIProcessor, ByVal fill As Action(Of frmOrderLines))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 If gui.Orderlines IsNot Nothing AndAlso gui.Orderlines.Visible Then
+                                     tmr.Stop()
+                                     fill(gui.Orderlines)
+                                     Find(Of Button)(gui.Orderlines, "btnAccept").PerformClick()
+                                 End If
+                             End Sub
+        tmr.Start()
+        Find(Of Button)(gui.OrderEntry, "btnNewLine").PerformClick()
+        tmr.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ANewOrderWithTwoLinesIsSavedWithItsTotals()
+        Dim gui As GUIProcessor = StartProgram()
+        gui.showOrderList()
+        Find(Of Button)(gui.OrderList, "btnNewOrder").PerformClick()
+        Dim customer As TextBox = Find(Of TextBox)(gui.OrderEntry, "txtCustomerNo")
+        For Each typed As Char In "01BAY"
+            customer.Text &= typed
+        Next
+        Assert.Equal("01-BAY", customer.Text)
+        Leave(customer)
+
+        AddLine(gui, Sub(lines)
+                         Dim item As TextBox = Find(Of TextBox)(lines, "txtItemNo")
+                         item.Text = "GADGET"
+                         Leave(item)
+                         Dim qty As TextBox = Find(Of TextBox)(lines, "txtQty")
+                         qty.Text = "3"
+                         Leave(qty)
+                     End Sub)
+        AddLine(gui, Sub(lines)
+                         Find(Of ComboBox)(lines, "cboType").SelectedItem = "Misc Charge"
+                         Find(Of TextBox)(lines, "txtDesc1").Text = "Delivery"
+                         Find(Of TextBox)(lines, "txtExtension").Text = "12.50"
+                     End Sub)
+        Dim rate As TextBox = Find(Of TextBox)(gui.OrderEntry, "txtDiscRate")
+        rate.Text = "10"
+        Leave(rate)
+        Assert.Equal("66.50", Find(Of TextBox)(gui.OrderEntry, "txtNetTotal").Text)
+        Find(Of Button)(gui.OrderEntry, "btnAccept").PerformClick()
+
+        Assert.Null(gui.OrderEntry)
+        Dim header As SO_SalesOrderHeader.SO_SalesOrderHeaderRow = New OrderListDB(Con, "").GetHeader("0000042")
+        Assert.Equal("BAY", header.CustomerNo)
+        Assert.Equal(72.5D, header.Total)
+        Assert.Equal(60D, header.TotalAmtSubjectToDiscount)
+        Assert.Equal(6D, header.DiscountAmt)
+        Assert.Equal(66.5D, header.TotalAmtAfterDisc)
+        Dim lineDB As New OrderLinesDB(Con, "")
+        Assert.Equal(60D, lineDB.GetLineDetail("0000042", "000").ExtensionAmt)
+        Assert.Equal("/M", lineDB.GetLineDetail("0000042", "001").ItemCode)
+        Assert.Equal(2, lineDB.Count("0000042"))
+        ' Marked for upload, and gone from the temp tables.
+        Assert.Equal(3, Scalar("SELECT count(*) FROM SO_SalesOrderHeader_HTMS WHERE Modified = 1") + Scalar("SELECT count(*) FROM SO_SalesOrderDetail_HTMS WHERE Modified = 1"))
+        Assert.Equal(0, lineDB.Count("0000042", True))
+        Assert.Equal(0, New OrderListDB(Con, "").GetSOHeaders(True).Count)
+    End Sub
+
+    <Fact>
+    Public Sub AReopenedOrderShowsItsLines()
+        Exec("INSERT INTO SO_SalesOrderDetail_HTMS VALUES ('0000041000', '0000041', '000', '1', 'WIDGET', 'Steel widget', 'EACH', 'Y', '', 9, 11, 99, 1, 0, 'N', '001', '', 0)")
+        Exec("INSERT INTO SO_SalesOrderDetail_HTMS VALUES ('0000041001', '0000041', '001', '4', '/C', '', '', 'N', '', 0, 0, 0, 0, 0, 'N', '', 'Call first', 0)")
+        Dim gui As GUIProcessor = StartProgram()
+        gui.showOrderList()
+        Dim list As DataGrid = Find(Of DataGrid)(gui.OrderList, "dgOrderList")
+        list.CurrentRowIndex = 0
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+
+        Assert.Equal("0000041", Find(Of TextBox)(gui.OrderEntry, "txtOrderNo").Text)
+        Dim shown As DataTable = Find(Of DataGrid)(gui.OrderEntry, "dgLines").DataSource
+        Assert.Equal({"WIDGET", "/C"}, shown.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ItemCode"))))
+        Assert.Equal("Call first", shown.Rows(1)("CommentText"))
+        Assert.Equal("99.00", Find(Of TextBox)(gui.OrderEntry, "txtNetTotal").Text)
+        Assert.Equal(2, New OrderLinesDB(Con, "").Count("0000041", True))
+    End Sub
+
+    <Fact>
+    Public Sub AnUnfinishedOrderIsResumedAtStartup()
+        Dim orders As New OrderListDB(Con, "")
+        Dim lines As New OrderLinesDB(Con, "")
+        orders.createTempSOHeaderTable()
+        lines.createTempSODetailTable()
+        orders.SaveToTempTable(orders.GetHeader("0000041"))
+        Dim charge As SO_SalesOrderDetail.SO_SalesOrderDetailRow = New SO_SalesOrderDetail().Tables(0).Rows.Add()
+        charge.SalesOrderNo = "0000041"
+        charge.LineSeqNo = "000"
+        charge.ItemType = "3"
+        charge.ItemCode = "/FREIGHT"
+        charge.ExtensionAmt = 15
+        lines.SaveToTempTbl(charge)
+
+        Dim gui As GUIProcessor = StartProgram()
+        gui.Show()
+
+        Assert.Null(gui.Customer)
+        Assert.True(gui.OrderEntry.Visible)
+        Assert.Equal("0000041", Find(Of TextBox)(gui.OrderEntry, "txtOrderNo").Text)
+        Assert.Equal("02-ZEN", Find(Of TextBox)(gui.OrderEntry, "txtCustomerNo").Text)
+        ' The totals come from the staged line, not from the stored 99.
+        Assert.Equal("15.00", Find(Of TextBox)(gui.OrderEntry, "txtNetTotal").Text)
+    End Sub
+
+    Private Function Scalar(ByVal sql As String) As Integer
+        Return CInt(New SqlCeCommand(sql, Con).ExecuteScalar())
+    End Function
+
+    ''' <summary>
+    ''' Closes every screen as the program's own closes do (ClosedByGUI), so that CloseApp does not
+    ''' run, then drops the database.
+    ''' </summary>
+    Public Shadows Sub Dispose() Implements IDisposable.Dispose
+        MainModule.GetField("ClosedByGUI").SetValue(Nothing, True)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Close()
+        Next
+        MainModule.GetField("ClosedByGUI").SetValue(Nothing, False)
+        MyBase.Dispose()
+    End Sub
+
+End Class
