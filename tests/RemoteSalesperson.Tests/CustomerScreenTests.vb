@@ -1,0 +1,152 @@
+''' <summary>
+''' The customer, contact and memo screens, opened by GUIProcessor on the device database of
+''' BLLDB.Tests (company ABC chosen, divisions on), with the rights to edit and add customers.
+''' </summary>
+Public Class CustomerScreenTests
+    Inherits DeviceDatabase
+
+    Public Sub New()
+        Exec("CREATE TABLE AR_Divisions_HTMS(AA nvarchar(2) PRIMARY KEY, ARDivisionDesc nvarchar(30), ARDivisionNo nvarchar(2), Modified bit)")
+        Exec("INSERT INTO AR_Divisions_HTMS VALUES ('01', 'Wholesale', '01', 0)")
+        Exec("CREATE TABLE SO_SalesOrderHistoryHeader_HTMS(AAAAAAA nvarchar(7) PRIMARY KEY, SalesOrderNo nvarchar(7), ARDivisionNo nvarchar(2), " &
+             "CustomerNo nvarchar(7), CustomerPONo nvarchar(15), OrderStatus nvarchar(1), TaxableAmt float, NonTaxableAmt float, " &
+             "SalesTaxAmt float, FreightAmt float, DiscountAmt float, Modified bit)")
+        Exec("INSERT INTO SO_SalesOrderHistoryHeader_HTMS VALUES ('0000031', '0000031', '01', 'ABC', 'PO-100', 'C', 100, 20, 8, 5, 10, 0)")
+        Exec("UPDATE SPBUserMaintenance_HTMS SET EditCustomersAllowYN = 'Y', AddNewCustomersAllowYN = 'Y'")
+        Exec("UPDATE AR_CustomerMemo_HTMS SET MemoDate = '20240105'")
+        Dim companyDB As New SP_CompanyInfoDB(Con, "")
+        companyDB.createSPTable()
+        Dim company As SP_CompanyInfo.SP_CompanyInfoRow = companyDB.NewSPCompanyInfo()
+        company.CompanyCode = "ABC"
+        company.ModuleCode = "S/P"
+        companyDB.Save(company)
+    End Sub
+
+    ''' <summary>Types the number into the customer screen and leaves the box.</summary>
+    Private Shared Function TypeCustomer(ByVal gui As GUIProcessor, ByVal typed As String) As TextBox
+        Dim number As TextBox = Find(Of TextBox)(gui.Customer, "txtCustomerNo")
+        number.Text = ""
+        TypeInto(number, typed)
+        Leave(number)
+        Return number
+    End Function
+
+    ''' <summary>Loads 01-ABC, closing the memo that pops up with it.</summary>
+    Private Shared Sub LoadAbc(ByVal gui As GUIProcessor)
+        WhileShown(Function() gui.Memo, Sub(memo) Find(Of Button)(memo, "btnOkay").PerformClick(), Sub() TypeCustomer(gui, "01abc"))
+    End Sub
+
+    Private Shared Sub OpenContacts(ByVal gui As GUIProcessor, ByVal work As Action(Of Form))
+        WhileShown(Function() gui.Contact, work, Sub() Find(Of Button)(gui.Customer, "btnContacts").PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub ACustomerTypedInFillsTheScreen()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       Dim popup As String = Nothing
+                       Dim number As TextBox = Nothing
+                       ' The mask puts in the division's dash; the memo set to pop up does.
+                       WhileShown(Function() gui.Memo,
+                                  Sub(memo)
+                                      popup = Find(Of TextBox)(memo, "txtMemoCode").Text
+                                      Find(Of Button)(memo, "btnOkay").PerformClick()
+                                  End Sub,
+                                  Sub() number = TypeCustomer(gui, "01abc"))
+
+                       Assert.Equal("01-ABC", number.Text)
+                       Assert.Equal("CREDIT", popup)
+                       Assert.Equal("ABC Hardware", Find(Of TextBox)(gui.Customer, "txtCustomerName").Text)
+                       Assert.Equal("Springfield", Find(Of TextBox)(gui.Customer, "txtCity").Text)
+                       Assert.Equal("JSMITH", Find(Of TextBox)(gui.Customer, "txtPrimaryContact").Text)
+                       Dim history As DataTable = Find(Of DataGrid)(gui.Customer, "dgOrder").DataSource
+                       Assert.Equal(123D, history.Rows.Cast(Of DataRow).Single()("Amount"))
+                       Assert.True(Find(Of Button)(gui.Customer, "btnEdit").Enabled)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ACustomerAddedOnTheScreenIsSavedAndMarkedForUpload()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       Using boxes As New MessageBoxes("OK", "OK")
+                           TypeCustomer(gui, "01new")
+                           Find(Of TextBox)(gui.Customer, "txtCustomerName").Text = "New Store"
+                           Find(Of TextBox)(gui.Customer, "txtCity").Text = "Peoria"
+                           Find(Of TextBox)(gui.Customer, "txtState").Text = "I1"
+                           Find(Of Button)(gui.Customer, "btnAccept").PerformClick()
+                           ' Corrected after the code's message, the same new customer is accepted.
+                           Find(Of TextBox)(gui.Customer, "txtState").Text = "IL"
+                           Find(Of Button)(gui.Customer, "btnAccept").PerformClick()
+
+                           Assert.Equal({"The customer 01-NEW was not found. Would you like to add this New Customer?",
+                                         "State: Has to be 2 letters" & vbLf}, boxes.Texts)
+                       End Using
+                       Assert.True(Find(Of Button)(gui.Customer, "btnEdit").Visible)
+                   End Sub)
+        Dim saved As AR_Customer.AR_CustomerDataSetRow = New CustomerDB(Con, "").GetCustomer("01", "NEW")
+        Assert.Equal("01NEW", saved.AAAAAAAAA)
+        Assert.Equal("New Store", saved.CustomerName)
+        Assert.Equal("IL", saved.State)
+        Assert.Equal("Y", saved.NewCustomerFlag)
+        Assert.True(saved.Modified)
+    End Sub
+
+    <Fact>
+    Public Sub AContactAndAMemoAreSaved()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       TypeCustomer(gui, "01bay")
+                       Using boxes As New MessageBoxes("OK", "OK")
+                           OpenContacts(gui, Sub(contacts)
+                                                 Enter(Find(Of TextBox)(contacts, "txtContactCode"), "buyer")
+                                                 Find(Of TextBox)(contacts, "txtContactName").Text = "Pat Buyer"
+                                                 Find(Of Button)(contacts, "btnAccept").PerformClick()
+                                                 Find(Of Button)(contacts, "btnOK").PerformClick()
+                                             End Sub)
+                           Assert.Null(gui.Contact)
+
+                           gui.Customer.Menu.MenuItems.Cast(Of MenuItem)().SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)()) _
+                               .Single(Function(m) m.Text = "View memos").PerformClick()
+                           Enter(Find(Of TextBox)(gui.Memo, "txtMemoCode"), "note")
+                           Find(Of TextBox)(gui.Memo, "txtSubject").Text = "Visit"
+                           Find(Of TextBox)(gui.Memo, "txtMemo").Text = "Bring samples."
+                           Find(Of Button)(gui.Memo, "btnAccept").PerformClick()
+
+                           Assert.Equal(2, boxes.Texts.Count)
+                       End Using
+                   End Sub)
+        Dim contact As AR_Contact.AR_CustomerContactDataSetRow = New ContactDB(Con, "").GetContact("01", "BAY", "BUYER")
+        Assert.Equal("Pat Buyer", contact.ContactName)
+        Assert.Equal("Y", contact.newContactFlag)
+        Assert.True(contact.Modified)
+        Dim memo As AR_CustomerMemo.AR_CustomerMemoDataSetRow = New MemoDB(Con, "").GetMemo("01", "BAY", "NOTE")
+        Assert.Equal("Visit", memo.MemoDesc)
+        Assert.Equal("Bring samples.", memo.MemoText)
+        Assert.Equal(Today.ToString("yyyyMMdd"), memo.MemoDate)
+        Assert.True(memo.Modified)
+    End Sub
+
+    <Fact>
+    Public Sub ContactsClosedByTheTitleBarOpenAgainOnTheNextCustomer()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       LoadAbc(gui)
+                       OpenContacts(gui, Sub(contacts) contacts.Close())
+
+                       TypeCustomer(gui, "01bay")
+                       Dim name As String = Nothing
+                       Using boxes As New MessageBoxes("Cancel")
+                           ' 01-BAY has no contact JSMITH; 01-ABC has.
+                           OpenContacts(gui, Sub(contacts)
+                                                 Enter(Find(Of TextBox)(contacts, "txtContactCode"), "JSMITH")
+                                                 name = Find(Of TextBox)(contacts, "txtContactName").Text
+                                                 Find(Of Button)(contacts, "btnOK").PerformClick()
+                                             End Sub)
+                           Assert.Equal({"The contact JSMITH was not found. Would you like to add this new contact?"}, boxes.Texts)
+                       End Using
+                       Assert.Equal("", name)
+                   End Sub)
+    End Sub
+
+End Class
