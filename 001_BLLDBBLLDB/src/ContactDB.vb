@@ -154,7 +154,7 @@ Public Class ContactDB
 
             If .ContactCode.Length > 10 Then
                 errItem = New Err
-                errItem.ErrField = "CustomerName"
+                errItem.ErrField = "ContactCode"
                 errItem.ErrMsg = "Length greater than 10"
                 errs.Add(errItem, "ContactCode")
             End If

@@ -71,7 +71,7 @@ Public Class ItemPriceDB
             itemDB = New CIITEMDB(_con, _COMPANY)
             'step 1 item validation
             If itemDB.validateItem(item) = False Then
-                Throw New Exception("Item" & item & " is not valid.")
+                Throw New Exception("Item " & item & " is not valid.")
             End If
             passedValidation = True
             If passedValidation Then

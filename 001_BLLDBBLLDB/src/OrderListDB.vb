@@ -367,7 +367,7 @@ Public Class OrderListDB
             headerRow = dTable.Tables(0).Rows.Add()
 
         Catch ex As Exception
-            Throw New Exception("Error in loading partial order header")
+            Throw New Exception("Error in creating a new sales order")
         Finally
             adapter = Nothing
         End Try
@@ -700,8 +700,10 @@ Public Class OrderListDB
                     HeaderRec.DiscountRate = FormatNumber(nDiscRate, Decimals, TriState.True, TriState.False, TriState.False)
                     TotalAmtAfterDisc = TotalAmt - nDiscAmt
                 Else
+                    nDiscAmt = HeaderRec.DiscountAmt
                     nDiscRate = (nDiscAmt / nDiscAmtSubject) * 100
                     HeaderRec.DiscountRate = FormatNumber(nDiscRate, Decimals, TriState.True, TriState.False, TriState.False)
+                    TotalAmtAfterDisc = TotalAmt - nDiscAmt
                 End If
             End If
 

@@ -167,7 +167,7 @@ Module MainModule
 
         ' Only the server or a failed call ends the loop, and the ENDSYNC command itself is still
         ' executed once.
-        Do While strCommand <> "ENDSYNC"
+        Do While UCase(strCommand) <> "ENDSYNC"
 
             If strException <> "" Then
 

@@ -346,6 +346,7 @@ Class Sync
         strSQLStatement = ""
         Try
             If strLastTableAccessed <> strTableName Then
+                strLastTableAccessed = ""
                 strKeyColumnName = Database.GetKeyColumnName(strTableName)
                 If strKeyColumnName = Nothing Then
                     Exit Sub
@@ -452,14 +453,19 @@ Class Sync
                             intIndex = 0
                         End If
 
+                        ' Determine Fields order in row
+                        For intCount = LBound(Sync.intOrderArr) To UBound(Sync.intOrderArr)
+                            If intIndex = System.Convert.ToSingle(Sync.intOrderArr(intCount)) Then Exit For
+                        Next
+
                         'DateTime in MAS90 is being returned YYYYMMDD, SQL wants
                         'it to be in MM/DD/YYYY format
-                        If Sync.strColDataType(intIndex) = "135" Then
+                        If Sync.strColDataType(intCount) = "135" Then
                             strData = Mid(strData, 5, 2) & "/" & Mid(strData, 7, 2) & "/" & Mid(strData, 1, 4)
                         End If
 
                         ' Update Key
-                        If intIndex = intKeyField Then
+                        If intCount = intKeyField Then
                             FAILED_KEY = strData
 
                             Try
@@ -495,11 +501,6 @@ Class Sync
                                 End If
                             End Try
                         End If
-
-                        ' Determine Fields order in row
-                        For intCount = LBound(Sync.intOrderArr) To UBound(Sync.intOrderArr)
-                            If intIndex = System.Convert.ToSingle(Sync.intOrderArr(intCount)) Then Exit For
-                        Next
 
                         'attach value to the appropriate order
                         ReDim Preserve Sync.strRecordArr(UBound(Sync.strColName) - 1)
@@ -887,6 +888,7 @@ Class Sync
             cmd = Database.dbConnection.CreateCommand
             cmd.CommandText = "UPDATE " & strTableName & " SET " & "Modified" & "=0 WHERE " & "Modified" & "=1"
             intRecordsCleared = cmd.ExecuteNonQuery()
+            strLastKeyValue = ""
         Catch ex As Exception
             strException = UNKNOWN_ERROR & "^" & ex.Message & "^" & FAILED_KEY
         Finally
@@ -956,7 +958,7 @@ Class Sync
         End If
         strDate = Mid(strDate, intSlash + 1)
         intPos = InStr(strDate, "/")
-        strDate = Mid(strDate, intPos + 1)
+        strDate = Mid(strDate, intPos + 1, 4)
         strDate = (strDate & strFirst & strSecond)
         ConvertDate = strDate
     End Function
@@ -970,6 +972,7 @@ Class Sync
         Dim intCount As Integer
 
         strException = Nothing
+        strLastTableAccessed = ""
 
         ReDim strByteArr(0)
         ReDim strBooleanArr(0)
@@ -1168,6 +1171,7 @@ Class Sync
 
         Parameters = GenericFunctions.Translate(Parameters, PRM_DEL, Chr(140))
         arrParameters = Split(Parameters, Chr(140))
+        FAILED_KEY = "0"
         If Not frmSync Is Nothing Then DisplayProgress(frmSync.lblSyncUpdate.Text, False)
         Try
             Select Case UCase(theFunction)
@@ -1184,12 +1188,14 @@ Class Sync
                     intLimit = CInt(arrParameters(1))
                     intRecordsCleared = CInt(arrParameters(2))
                     ClearModifiedBits(strTableName, intLimit, intRecordsCleared)
+                    arrParameters(2) = CStr(intRecordsCleared)
                 Case "DELETERECORDS"
                     DeleteRecords(arrParameters(0), arrParameters(1))
                 Case "GETMODIFIEDRECORDS"
                     strTableName = CStr(arrParameters(0))
                     intLimit = CInt(arrParameters(1))
                     GetModifiedRecords(strTableName, intLimit, arrParameters(2))
+                    arrParameters(1) = CStr(intLimit)
                 Case "READRECORDS"
                     ReadRecords(arrParameters(0), arrParameters(1), arrParameters(2))
                 Case "WRITERECORDS"
@@ -1200,6 +1206,7 @@ Class Sync
                     intRecordsWritten = CInt(arrParameters(4))
                     intEOF = CInt(arrParameters(5))
                     WriteRecords(strTableName, strRecords, strLastKey, intLimit, intRecordsWritten, intEOF)
+                    arrParameters(4) = CStr(intRecordsWritten)
                     arrParameters(1) = ""
                 Case "UPDATERECORDS"
                     UpdateRecords(arrParameters(0), arrParameters(1), arrParameters(2))

@@ -92,6 +92,7 @@ Public Class ServerSettings
                 ' the caret at 3, the text becomes "808" and the caret moves to 2. Setting Text
                 ' raises TextChanged again, so the shortened text is checked again.
                 nPos = tbxServerPort.SelectionStart
+                If nPos = 0 Then nPos = Len(tbxServerPort.Text)
                 If nPos <> Len(tbxServerPort.Text) Then
                     tbxServerPort.Text = _
                         Mid(tbxServerPort.Text, 1, nPos - 1) & Mid(tbxServerPort.Text, nPos + 1)

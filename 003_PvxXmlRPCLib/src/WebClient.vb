@@ -255,7 +255,7 @@ Public Class WebClient
         Try
             System.IO.File.Delete(_serverXMLFile)
         Catch DirNotFound As DirectoryNotFoundException
-            System.IO.Directory.CreateDirectory(ROOT_DIRECTORY)
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(_serverXMLFile))
         Catch ex As Exception
         End Try
 
@@ -265,7 +265,7 @@ Public Class WebClient
             xmlWriteSet = New XmlTextWriter(_serverXMLFile, Nothing)
 
         Catch DirNotFound As DirectoryNotFoundException
-            System.IO.Directory.CreateDirectory(ROOT_DIRECTORY)
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(_serverXMLFile))
             xmlWriteSet = New XmlTextWriter(_serverXMLFile, Nothing)
         End Try
 

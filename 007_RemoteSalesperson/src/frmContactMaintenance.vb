@@ -221,7 +221,7 @@ Public Class frmContactMaintenance
                     btnOK.Visible = True
                     btnOK.Enabled = True
                     btnEdit.Visible = True
-                    btnEdit.Enabled = True
+                    btnEdit.Enabled = False
                     btnCancel.Visible = True
                     btnCancel.Enabled = False
                     btnDelete.Enabled = False

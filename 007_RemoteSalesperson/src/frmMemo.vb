@@ -71,6 +71,7 @@ Public Class frmMemo
             ' restores relative to these values.
             MemoHeight = txtMemo.Height
             ButtonTop = btnAccept.Top
+            LibraryMaster.EditMenu.CreateMenu(Me, mnuMain, LibraryMaster.EditMenu.DFLT_EDIT_MENU_POSITION)
 
             If _AutoMemo Is Nothing Then
                 _formState = 0
@@ -644,15 +645,12 @@ Public Class frmMemo
         _formState = 0
         formStateHandler(_formState)
     End Sub
-    ''' <summary>
-    ''' The date picker is not cleared here.
-    ''' </summary>
     Public Sub Form_Clean()
 
         txtMemoCode.Text = ""
         txtSubject.Text = ""
         txtMemo.Text = ""
-        lblMemoDate.Text = ""
+        MemoDatePicker.Value = Today
 
     End Sub
 

@@ -184,6 +184,7 @@ namespace SY058CCC
                                                     clearPartialFields();
                                                     clearPvxData();
                                                 }
+                                                arrRetVal = new string[] { };// any other failure text: a later Authorize sends again
                                             }
                                             // Credit responses are indexed up to 8, so any
                                             // response longer than one element must hold at least
@@ -296,7 +297,7 @@ namespace SY058CCC
                             }
                             else
                             {
-                                arrErrorMsg.Add("Credit card number is required. Code: 723046");
+                                DisplayMessage("Credit card number is required. Code: 723046");
                             }
                         }
                         //this is the score for swipe credit card
@@ -353,6 +354,7 @@ namespace SY058CCC
                                                 clearPartialFields();
                                                 clearPvxData();                                                
                                             }
+                                            arrRetVal = new string[] { };// any other failure text: a later Authorize sends again
                                         }
                                         if (response.Length > 1)
                                         {
@@ -367,10 +369,8 @@ namespace SY058CCC
                                             // "2704" becomes "0427", the same form the typed path
                                             // stores.
                                             ExpireDate = expDate.Substring(2, 2) + expDate.Substring(0, 2);
-                                            // The swipe path reports the typed confirmation
-                                            // digits. These equal the track digits only when
-                                            // Last4Required is 1.
-                                            Last4Digit = txtLast4Digits.Text;
+                                            // The last 4 digits read from the track.
+                                            Last4Digit = last4;
                                             PvxApprovalIndicator = response[0];
                                             if (response[0] != connectionOne && response[0] != connectionTwo)
                                             {
@@ -517,6 +517,7 @@ namespace SY058CCC
                         clearPartialFields();
                         clearPvxData();
                     }
+                    arrRetVal = new string[] { };// any other failure text: the next PIN entry sends again
                 }
                 if (response.Length > 1)
                 {

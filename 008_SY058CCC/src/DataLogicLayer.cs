@@ -127,14 +127,14 @@ namespace SY058CCC
                                                                c_ship_state, c_ship_zip, c_ship_country);
                         break;
 
-                    case "BANKDCARD_RECURRING_SALE":
+                    case "BANKCARD_RECURRING_SALE":
                         result = objSPS.BankCard_Recurring_Sale(strMerchantId, strMerchantKey, c_name, c_Address, c_city,
                                              c_state, c_zip, c_country, c_email, cc_number, cc_expiry, cc_cvv,
                                              t_customernumber, strAmount, t_shippng, t_tax, t_ordernumber, c_phone,
                                              c_fax, c_ship_name, c_ship_address, c_ship_city, c_ship_state, c_ship_zip, c_ship_country);
                         break;
 
-                    case "BANKDCARD_RECURRING_AUTHONLY":
+                    case "BANKCARD_RECURRING_AUTHONLY":
                         result = objSPS.Bankcard_Recurring_Authonly(strMerchantId, strMerchantKey, c_name, c_Address, c_city,
                                              c_state, c_zip, c_country, c_email, cc_number, cc_expiry, cc_cvv,
                                              t_customernumber, strAmount, t_shippng, t_tax, t_ordernumber, c_phone,
@@ -269,7 +269,7 @@ namespace SY058CCC
                     // text is repeated for code 999999, so changing one does not change the other.
                     errMessage = "Please log into the Virtual Terminal to review your transaction history to determine the status of this" + Environment.NewLine + "transaction. If you need assistance, please contact Technical Support at 877-470-4001.";
                     break;
-                case "90000":
+                case "900000":
                     errMessage = "Order number value is invalid or was left blank";
                     break;
                 case "900001":

@@ -304,13 +304,13 @@ namespace SY058CCC
             get { return this.iLast4Required; }
             set 
             { 
-                if(this.iLast4Required == 0) 
+                if(value == 0) 
                 {
                     this.iLast4Required = value; 
                     this.txtLast4Digits.Enabled = false;
                 }
 
-                if(this.iLast4Required == 1) 
+                if(value == 1) 
                 {
                     this.iLast4Required = value;
                     this.txtLast4Digits.Enabled = true;                
@@ -641,6 +641,7 @@ namespace SY058CCC
             {
                 if (arrServiceRes[0] == remoteServerNameException || arrServiceRes[0] == inetRequiredException)
                     this.internetResponse("723005");
+                this.arrRetVal = new string[] { };// any other failure text: a later Authorize sends again
             }
 
             if (arrServiceRes.Length > 1)
@@ -796,6 +797,7 @@ namespace SY058CCC
                         {
                             this.internetResponse("723017");
                         }
+                        this.arrRetVal = new string[] { };// any other failure text: the next PIN entry sends again
                     }
 
                     if (arrServiceRes.Length > 1)
@@ -869,7 +871,7 @@ namespace SY058CCC
                     frmAuthorizing.ShowDialog();
                     arrServiceRes = this.arrRetVal;
 
-                    if (arrRetVal.Length > 0)
+                    if (arrRetVal.Length > 1)
                     {
                         this.PvxApprovalIndicator = arrServiceRes[0];
                         this.PvxSPS_Code = arrServiceRes[1];
@@ -904,6 +906,7 @@ namespace SY058CCC
                         this.txtTrackData.Text = "";
                         this.txtLast4Digits.Text = "";
                     }
+                    else this.arrRetVal = new string[] { };// a failure text: the next PIN entry sends again
 
                     // As above, the pin pad transaction is closed and the device released whatever
                     // the reply.

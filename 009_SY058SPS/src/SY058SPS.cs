@@ -218,8 +218,8 @@ namespace SY058SPS
             return dataArray;
         }
         /// <summary>
-        /// Keyed credit or refund. Returns the nine-field layout but never updates Last4Digit, so
-        /// that property still shows the previous card.
+        /// Keyed credit or refund. Returns the nine-field layout and keeps the card's last four
+        /// digits in Last4Digit.
         /// </summary>
         public string[] BankCard_Credit_Or_Refund(string M_ID, string M_KEY, string C_NAME, string C_ADDRESS, string C_CITY, string C_STATE, string C_ZIP, string C_COUNTRY, string C_EMAIL, string C_CARDNUMBER, string C_EXP, string C_CVV, string T_CUSTOMER_NUMBER, string T_AMT, string T_SHIPPING, string T_TAX, string T_ORDERNUM, string C_TELEPHONE, string C_FAX, string C_SHIP_NAME, string C_SHIP_ADDRESS, string C_SHIP_CITY, string C_SHIP_STATE, string C_SHIP_ZIP, string C_SHIP_COUNTRY)
         {
@@ -238,6 +238,7 @@ namespace SY058SPS
             dataArray[6] = m_dt.Rows[0]["RISK_INDICATOR"].ToString();
             dataArray[7] = m_dt.Rows[0]["REFERENCE"].ToString();
             dataArray[8] = m_dt.Rows[0]["ORDER_NUMBER"].ToString();
+            strLast4Digit = C_CARDNUMBER.Substring((C_CARDNUMBER.Length - 4), 4);
             strApprovalIndicator = m_dt.Rows[0]["APPROVAL_INDICATOR"].ToString();
             strCode = m_dt.Rows[0]["CODE"].ToString();
             strMessage = m_dt.Rows[0]["MESSAGE"].ToString();
@@ -759,7 +760,7 @@ namespace SY058SPS
             return dataArray;
         }
         /// <summary>
-        /// Keyed sale with AVS. Unlike the other keyed methods, it does not update Last4Digit.
+        /// Keyed sale with AVS.
         /// </summary>
         public string[] BankCard_Retail_Keyed_Sale_With_avs(string M_ID, string M_KEY, string T_AMT, string C_CARDNUMBER, string C_EXP, string C_ADDRESS, string C_ZIP)
         {
@@ -778,6 +779,7 @@ namespace SY058SPS
             dataArray[6] = m_dt.Rows[0]["RISK_INDICATOR"].ToString();
             dataArray[7] = m_dt.Rows[0]["REFERENCE"].ToString();
             dataArray[8] = m_dt.Rows[0]["ORDER_NUMBER"].ToString();
+            strLast4Digit = C_CARDNUMBER.Substring((C_CARDNUMBER.Length - 4), 4);
             strApprovalIndicator = m_dt.Rows[0]["APPROVAL_INDICATOR"].ToString();
             strCode = m_dt.Rows[0]["CODE"].ToString();
             strMessage = m_dt.Rows[0]["MESSAGE"].ToString();
@@ -1030,7 +1032,7 @@ namespace SY058SPS
         }
         /// <summary>
         /// Report methods return a flat array with one slot per table column, filled in column
-        /// order from the row values. The array fits one row. With no rows every slot stays null.
+        /// order from the row values, row after row. With no rows every slot stays null.
         /// The stored response properties are never changed here.
         /// </summary>
         public string[] View_Settled_Batch_Summary(string M_ID, string M_KEY, string START_DATE, string END_DATE, bool INCLUDE_BANKCARD, bool INCLUDE_VIRTUAL_CHECK)
@@ -1040,9 +1042,8 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_SETTLED_BATCH_SUMMARY(M_ID, M_KEY, START_DATE, END_DATE, INCLUDE_BANKCARD, INCLUDE_VIRTUAL_CHECK);
             m_dt = m_ds.Tables[0];
-            // The length is fixed from Columns.Count, so it does not depend on how many rows came
-            // back.
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            // One slot per column for each row (one row's worth when none came back).
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1063,7 +1064,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_VIRTUAL_CHECK_REJECTS_BY_DATE(M_ID, M_KEY, START_DATE, END_DATE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1082,7 +1083,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_VIRTUAL_CHECK_TRANSACTION_DETAIL(M_ID, M_KEY, REFERENCE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1104,7 +1105,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_SETTLED_BATCH_SUMMARY_90(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1123,7 +1124,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_VIRTUAL_CHECK_REJECTS(M_ID, M_KEY, REJECT_DATE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1142,7 +1143,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_BANKCARD_SETTLED_BATCH_LISTING(M_ID, M_KEY, BATCH_REFERENCE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1161,7 +1162,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_BANKCARD_TRANSACTION_DETAIL(M_ID, M_KEY, REFERENCE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1221,7 +1222,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_VIRTUAL_CHECK_SETTLED_BATCH_LISTING(M_ID, M_KEY, BATCH_REFERENCE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1240,7 +1241,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_VIRTUAL_CHECK_REPAYMENTS_30(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1259,7 +1260,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.TRANSACTION_STATUS_CHANGED_SEARCH(M_ID, M_KEY, CUSTOMER_NAME, AMOUNT, START_DATE, END_DATE, ORDER_NUMBER, REFERENCE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1278,7 +1279,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.ADVANCED_TRANSACTION_SEARCH_100(M_ID, M_KEY, CUSTOMER_NAME, AMOUNT, START_DATE, END_DATE, ORDER_NUMBER, REFERENCE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1297,7 +1298,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.VIEW_VIRTUAL_CHECK_ORIGINATOR_LISTING(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1316,7 +1317,7 @@ namespace SY058SPS
             VTERM_REPORTING svc = new VTERM_REPORTING();
             m_ds = svc.BASIC_TRANSACTION_SEARCH_100(M_ID, M_KEY, CUSTOMER_NAME, AMOUNT, START_DATE, END_DATE);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1346,7 +1347,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_SCHEDULE_LISTING(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1365,7 +1366,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_BANKCARD_PROCESSED(M_ID, M_KEY, StartDate, EndDate, OrderNumber);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1401,7 +1402,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.SEARCH_RECURRING_DAILY_SCHEDULE(M_ID, M_KEY, DAILY_INTERVAL, NON_BUSINESS_DAYS);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1420,7 +1421,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_TRANSACTION_DETAIL(M_ID, M_KEY, RECURRING_ID);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1446,7 +1447,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_TRANSACTION_LISTING(M_ID, M_KEY, ACTIVE, GROUP_ID, SCHEDULE_ID, SORT);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1465,7 +1466,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_BANKCARD_PROCESSED(M_ID, M_KEY, StartDate, EndDate);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1484,7 +1485,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_VIRTUALCHECK_PROCESSED(M_ID, M_KEY, StartDate, EndDate, OrderNumber);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1508,7 +1509,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.PAYER_BANKCARD_SALE(M_ID, M_KEY, CUSTOMER_ID, PAYER_ID, T_AMT, T_SHIPPING, T_TAX, T_ORDERNUM);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1552,7 +1553,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_GROUP_LISTING(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1575,7 +1576,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.PAYER_VIRTUALCHECK_SALE(M_ID, M_KEY, CUSTOMER_ID, PAYER_ID, T_AMT, T_SHIPPING, T_TAX, T_ORDERNUM);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1594,7 +1595,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_PAYER_LISTING(M_ID, M_KEY, CUSTOMER_ID);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1631,7 +1632,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.PAYER_BANKCARD_AUTHONLY(M_ID, M_KEY, CUSTOMER_ID, PAYER_ID, T_AMT, T_SHIPPING, T_TAX, T_ORDERNUM);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1660,7 +1661,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_CUSTOMER_DETAIL(M_ID, M_KEY, CUSTOMER_ID);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1679,7 +1680,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_PAYER_DETAIL(M_ID, M_KEY, CUSTOMER_ID, PAYER_ID);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1712,7 +1713,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.SEARCH_RECURRING_MONTHLY_SCHEDULE(M_ID, M_KEY, MONTHLY_INTERVAL, DAY_OF_MONTH, NON_BUSINESS_DAYS, START_OFFSET);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1738,7 +1739,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_CUSTOMER_LISTING(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1768,7 +1769,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.VIEW_RECURRING_VIRTUALCHECK_PROCESSED(M_ID, M_KEY, StartDate, EndDate);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1787,7 +1788,7 @@ namespace SY058SPS
             RECURRING svc = new RECURRING();
             m_ds = svc.GET_RECURRING_EXPIRATION_REPORT(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1817,7 +1818,7 @@ namespace SY058SPS
             DEBIT_CARD svc = new DEBIT_CARD();
             m_ds = svc.BATCH_SETTLEMENT(M_ID, M_KEY, BATCH_COUNT, BATCH_NET);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1836,7 +1837,7 @@ namespace SY058SPS
             DEBIT_CARD svc = new DEBIT_CARD();
             m_ds = svc.CREDIT(M_ID, M_KEY, T_TRACKDATA, T_AMT, T_ORDERNUM, T_PIN, T_TERMINAL_NUMBER);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach ( DataRow row in m_dt.Rows)
             {
@@ -1855,7 +1856,7 @@ namespace SY058SPS
             DEBIT_CARD svc = new DEBIT_CARD();
             m_ds = svc.BATCH_INQUIRY(M_ID, M_KEY);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {
@@ -1878,7 +1879,7 @@ namespace SY058SPS
             DEBIT_CARD svc = new DEBIT_CARD();
             m_ds = svc.SALE(M_ID, M_KEY, T_TRACKDATA, T_AMT, T_TAX, T_CASH_BACK_AMT, T_ORDERNUM, T_PIN, T_TERMINAL_NUMBER);
             m_dt = m_ds.Tables[0];
-            string[] dataArray = new string[(m_dt.Columns.Count)];
+            string[] dataArray = new string[(m_dt.Columns.Count * Math.Max(1, m_dt.Rows.Count))];
             int i = 0;
             foreach (DataRow row in m_dt.Rows)
             {

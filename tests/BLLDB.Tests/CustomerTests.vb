@@ -117,6 +117,10 @@ Public Class CustomerTests
             .newContactFlag = "Y"
             .Modified = True
         End With
+        contact.ContactCode = "PURCHASING1"
+        Assert.False(db.IsValid(contact))
+        Assert.Equal("ContactCode: Length greater than 10" & vbLf, general.ErrMsg())
+        contact.ContactCode = "MLEE"
         Assert.True(db.IsValid(contact))
         Assert.True(db.Save(contact, customer))
         Assert.Equal("Mary Lee", db.GetContact("01", "BAY", "MLEE").ContactName)

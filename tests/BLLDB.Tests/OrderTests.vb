@@ -109,6 +109,13 @@ Public Class OrderTests
         orders.CalculateDiscount(header, 2)
         Assert.Equal(0D, header.DiscountAmt)
         Assert.Equal(250D, header.TotalAmtAfterDisc)
+        ' A return: the amount works back to the rate the same way on a negative amount.
+        header.Total = -250
+        header.TotalAmtSubjectToDiscount = -200
+        header.DiscountAmt = -30
+        orders.CalculateDiscount(header, 2, True)
+        Assert.Equal(15D, header.DiscountRate)
+        Assert.Equal(-220D, header.TotalAmtAfterDisc)
     End Sub
 
     <Fact>

@@ -44,7 +44,7 @@ Public Class CommandLineSyncTests
         Dim log As String = serverOut.ToString()
         Assert.Contains("<- SYNCINIT answered: " & table & "~,~0", log)
         Assert.Contains("<- READRECORDS answered: " & table & "~,~K1~;~K2~,~True~.~5~.~2.5~.~20240102~.~K1~.~Widget~;~False~.~7~.~3~.~20231231~.~K2~.~Gadget", log)
-        Assert.Contains("<- GETMODIFIEDRECORDS answered: " & table & "~,~0~,~False~.~7~.~3~.~20231231~.~K2~.~Gadget", log)
+        Assert.Contains("<- GETMODIFIEDRECORDS answered: " & table & "~,~1~,~False~.~7~.~3~.~20231231~.~K2~.~Gadget", log)
         ' The deleted key is no longer found; no other command reported an error.
         Assert.Matches("<- READRECORDS error: 1006\^[^\n]*\^K2", log)
         Assert.Equal(1, log.Split({"error:"}, StringSplitOptions.None).Length - 1)
@@ -57,6 +57,72 @@ Public Class CommandLineSyncTests
                 Assert.Equal(0, CInt(cmd.ExecuteScalar()))
             End Using
         End Using
+    End Sub
+
+    ' Counts come back in their slots; the upload keeps the right table's key after another table was
+    ' written, starts again after CLEARMODIFIEDBITS, and sends dates as YYYYMMDD even with a time.
+    ' A table whose columns are not in wire order (B) is written and updated field by field.
+    <Fact>
+    Public Sub UploadAndCountsAcrossTablesAndPasses()
+        Dim serverOut As New StringBuilder()
+        Dim port As Integer = FreePort()
+        Dim server As Process = StartServer(port, serverOut,
+            "SYNCINIT " & table & "~,~",
+            "CREATETABLE " & table & "~,~BOOLEAN:Active~;~INTEGER:Qty~;~DOUBLE:Price~;~DATE:LastSold~;~STRING:AAItemCode(10)~;~STRING:Descr(30)~,~0",
+            "CREATETABLE " & table & "B~,~DATE:Since~;~STRING:AAOther(10)~;~INTEGER:Num~,~0",
+            "WRITERECORDS " & table & "~,~1~.~5~.~2.5~.~20240102~.~K1~.~Widget~;~0~.~7~.~3~.~20231231~.~K2~.~Gadget~,~~,~0~,~0~,~0",
+            "DIRECTSQL UPDATE " & table & " SET Modified=1",
+            "GETMODIFIEDRECORDS " & table & "~,~0~,~",
+            "WRITERECORDS " & table & "B~,~3~.~20240105~.~B1~,~~,~0~,~0~,~0",
+            "WRITERECORDS " & table & "B~,~4~.~20240106~.~B1~,~~,~0~,~0~,~0",
+            "READRECORDS " & table & "B~,~B1~,~",
+            "GETMODIFIEDRECORDS " & table & "~,~0~,~",
+            "CLEARMODIFIEDBITS " & table & "~,~0~,~0",
+            "DIRECTSQL UPDATE " & table & " SET Modified=1, LastSold='2024-01-02 15:04:05' WHERE AAItemCode='K1'",
+            "GETMODIFIEDRECORDS " & table & "~,~0~,~",
+            "DELETETABLE " & table,
+            "DELETETABLE " & table & "B",
+            "ENDSYNC 0~,~")
+        Try
+            RunCFSync(port)
+        Finally
+            server.Kill()
+        End Try
+
+        Dim log As String = serverOut.ToString()
+        Dim both As String = "True~.~5~.~2.5~.~20240102~.~K1~.~Widget~;~False~.~7~.~3~.~20231231~.~K2~.~Gadget"
+        Assert.Contains("<- WRITERECORDS answered: " & table & "~,~~,~~,~0~,~2~,~0", log)
+        Assert.Equal(2, log.Split({"<- GETMODIFIEDRECORDS answered: " & table & "~,~2~,~" & both & vbLf}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(2, log.Split({"<- WRITERECORDS answered: " & table & "B~,~~,~~,~0~,~1~,~0"}, StringSplitOptions.None).Length - 1)
+        Assert.Contains("<- READRECORDS answered: " & table & "B~,~B1~,~4~.~20240106~.~B1", log)
+        Assert.Contains("<- CLEARMODIFIEDBITS answered: " & table & "~,~0~,~2", log)
+        Assert.Contains("<- GETMODIFIEDRECORDS answered: " & table & "~,~1~,~True~.~5~.~2.5~.~20240102~.~K1~.~Widget" & vbLf, log)
+        Assert.DoesNotContain("error:", log)
+    End Sub
+
+    ' An error that concerns no key carries "0" as its key, also after a command that set one, and a
+    ' lowercase endsync ends the sync as the uppercase one does.
+    <Fact>
+    Public Sub ErrorKeyAndLowercaseEndsync()
+        Dim serverOut As New StringBuilder()
+        Dim port As Integer = FreePort()
+        Dim server As Process = StartServer(port, serverOut,
+            "SYNCINIT " & table & "~,~",
+            "CREATETABLE " & table & "~,~STRING:AAItemCode(10)~,~0",
+            "WRITERECORDS " & table & "~,~K1~,~~,~0~,~0~,~0",
+            "DELETETABLE " & table,
+            "DELETETABLE " & table,
+            "endsync 0~,~",
+            "DIRECTSQL after endsync")
+        Try
+            RunCFSync(port)
+        Finally
+            server.Kill()
+        End Try
+
+        Dim log As String = serverOut.ToString()
+        Assert.Matches("<- DELETETABLE error: 1000\^[^\n]*\^0\n", log)
+        Assert.DoesNotContain("after endsync", log)
     End Sub
 
     ' A command the device cannot carry out, or a server that is not there, aborts the sync: the

@@ -143,4 +143,18 @@ Public Class XmlRpcClientTests
                                                   End Sub)
     End Sub
 
+    ' The settings dialog saves into CF Sync's own folder (\Program Files\EvriVan\CF Sync\), which a
+    ' fresh device does not have yet: the file's folder is created and the settings read back.
+    <Fact>
+    Public Sub SettingsAreSavedIntoAMissingFolder()
+        Dim file As String = "\Program Files\EvriVan\PvxTests" & Environment.TickCount & "\ServerSettings.xml"
+        Dim client As New Pvx_Xml_RPCLib.WebClient(file)
+        client.Server = "127.0.0.1"
+        client.Port = "8080"
+        client.WriteXML()
+        Dim saved As New Pvx_Xml_RPCLib.WebClient(file)
+        Assert.Equal("127.0.0.1", saved.Server)
+        Assert.Equal("8080", saved.Port)
+    End Sub
+
 End Class

@@ -149,4 +149,48 @@ Public Class CustomerScreenTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AfterADeleteTheContactScreenOffersNoEdit()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       LoadAbc(gui)
+                       Using boxes As New MessageBoxes("OK", "OK")
+                           OpenContacts(gui, Sub(contacts)
+                                                 Enter(Find(Of TextBox)(contacts, "txtContactCode"), "buyer")
+                                                 Find(Of TextBox)(contacts, "txtContactName").Text = "Pat Buyer"
+                                                 Find(Of Button)(contacts, "btnAccept").PerformClick()
+                                                 Find(Of Button)(contacts, "btnEdit").PerformClick()
+                                                 Find(Of Button)(contacts, "btnDelete").PerformClick()
+                                                 ' Edit would reopen the deleted row: what is typed then is "saved" to no row.
+                                                 Assert.False(Find(Of Button)(contacts, "btnEdit").Enabled)
+                                                 Find(Of Button)(contacts, "btnOK").PerformClick()
+                                             End Sub)
+                           Assert.Equal("Would you like to delete contact BUYER?", boxes.Texts.Last())
+                       End Using
+                   End Sub)
+        Assert.False(New ContactDB(Con, "").ExistingContact("01", "ABC", "BUYER"))
+    End Sub
+
+    <Fact>
+    Public Sub ANewMemoStartsFromTodayAndHasAnEditMenu()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       LoadAbc(gui)
+                       Using boxes As New MessageBoxes("OK", "OK")
+                           gui.Customer.Menu.MenuItems.Cast(Of MenuItem)().SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)()) _
+                               .Single(Function(m) m.Text = "View memos").PerformClick()
+                           Assert.Contains("Paste", gui.Memo.Menu.MenuItems(0).MenuItems.Cast(Of MenuItem)().Select(Function(m) m.Text))
+                           ' The pop-up memo CREDIT is dated 1/5/2024; after its Cancel, a new memo is added.
+                           Enter(Find(Of TextBox)(gui.Memo, "txtMemoCode"), "CREDIT")
+                           Find(Of Button)(gui.Memo, "btnCancel").PerformClick()
+                           Enter(Find(Of TextBox)(gui.Memo, "txtMemoCode"), "note")
+                           Find(Of TextBox)(gui.Memo, "txtSubject").Text = "Visit"
+                           Find(Of TextBox)(gui.Memo, "txtMemo").Text = "Bring samples."
+                           Find(Of Button)(gui.Memo, "btnAccept").PerformClick()
+                           Assert.Equal(1, boxes.Texts.Count)
+                       End Using
+                   End Sub)
+        Assert.Equal(Today.ToString("yyyyMMdd"), New MemoDB(Con, "").GetMemo("01", "ABC", "NOTE").MemoDate)
+    End Sub
+
 End Class

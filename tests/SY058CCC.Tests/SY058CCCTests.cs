@@ -188,15 +188,18 @@ public class SY058CCCTests : IClassFixture<StandIn>
         return ClosingMessages(card.AuthorizeClick, whileShown);
     }
 
-    [Fact]
-    public void DeclinedKeyedSaleFillsThePvxResultsWhileItIsReported()
+    [Theory]
+    [InlineData("BANKCARD_SALE")]
+    [InlineData("BANKCARD_RECURRING_SALE")]
+    public void DeclinedKeyedSaleFillsThePvxResultsWhileItIsReported(string type)
     {
         CardPaymentControl card = Host();
+        card.TransactionType = type;
         EnterKeyedCard(card, "4111111111111111");
         string[] shown = null;
         List<string> messages = Authorize(card, m => shown = new[] { card.PvxApprovalIndicator, card.PvxSPS_Code, card.PvxSPS_OrderNumber, card.ErrorMessage, card.Last4Digit, card.ExpireDate });
 
-        Assert.Contains("TRANSACTION_PROCESSING BANKCARD_SALE", standIn.TakeCalls());
+        Assert.Contains("TRANSACTION_PROCESSING " + type, standIn.TakeCalls());
         Assert.Equal(new[] { "There was an error processing the credit card. Error details: Credit Card Declined(000002). Code: 723037" }, messages);
         Assert.Equal(new[] { "E", "000002", "0000123", "Credit Card Declined", "1111", "1229" }, shown);
         // A declined card is cleared so that another can be tried.
@@ -245,9 +248,29 @@ public class SY058CCCTests : IClassFixture<StandIn>
         Assert.Equal(new[] { "There was an error processing the credit card. Error details: Credit Card Declined(000002). Code:723043" }, messages);
     }
 
+    [Fact]
+    public void ApprovedSwipeReportsTheTracksLast4Digits()
+    {
+        CardPaymentControl card = Host();
+        TypeAsReader(card, "txtCardNumber", SwipedCard);
+        Enter(card, "txtZipCode", "92618");
+        standIn.Approve(true);
+        try
+        {
+            Assert.Empty(Authorize(card));
+        }
+        finally
+        {
+            standIn.Approve(false);
+        }
+
+        Assert.Equal(new[] { "A", "1111" }, new[] { card.PvxApprovalIndicator, card.Last4Digit });
+    }
+
     [Theory]
     [InlineData("41111", "Credit card number must be at least 13 digits long and no longer than 16 digits. Code:723023")]
     [InlineData("1234567890123", "Credit card does not match payment type. Code:723026")]
+    [InlineData("", "Credit card number is required. Code: 723046")]
     public void BadCardNumberIsRefusedBeforeAnyRequest(string number, string message)
     {
         CardPaymentControl card = Host();
@@ -277,6 +300,34 @@ public class SY058CCCTests : IClassFixture<StandIn>
         EnterKeyedCard(card, "4111111111111111");
         Authorize(card);
         Assert.Contains("TRANSACTION_PROCESSING BANKCARD_SALE", standIn.TakeCalls());
+    }
+
+    [Fact]
+    public void AnswerThatIsNoSoapReplyStillAllowsAnotherTry()
+    {
+        CardPaymentControl card = Host();
+        EnterKeyedCard(card, "4111111111111111");
+        // The stand-in's control page answers plain text, which the client cannot read.
+        SY058SPS.Properties.Settings.Default["zaltevan_SPS_Library_net_sagepayments_www_TRANSACTION_PROCESSING"] = standIn.Url + "control/decline";
+        try
+        {
+            Authorize(card);
+        }
+        finally
+        {
+            SY058SPS.Properties.Settings.Default["zaltevan_SPS_Library_net_sagepayments_www_TRANSACTION_PROCESSING"] = standIn.Url + "TRANSACTION_PROCESSING";
+        }
+        standIn.TakeCalls();
+
+        EnterKeyedCard(card, "4111111111111111");
+        Authorize(card);
+        Assert.Contains("TRANSACTION_PROCESSING BANKCARD_SALE", standIn.TakeCalls());
+    }
+
+    [Fact]
+    public void OrderNumberCodeHasItsMessage()
+    {
+        Assert.Equal("Order number value is invalid or was left blank", new DataLogicLayer().ResponseErrorMessage("900000"));
     }
 
     [Fact]

@@ -3,6 +3,9 @@ using System.Diagnostics;
 using System.IO;
 using System.Net;
 using System.Net.Sockets;
+using System.Data;
+using System.Text;
+using System.Xml;
 using SY058SPS.Properties;
 using Xunit;
 
@@ -94,6 +97,18 @@ public class SY058SPSTests : IClassFixture<GatewayStandIn>
     }
 
     [Fact]
+    public void KeyedCreditAndKeyedSaleWithAvsKeepTheirCardsLast4Digits()
+    {
+        var client = new SY058SPS.SY058SPS();
+        client.BankCard_Retail_Keyed_Sale("MID", "KEY", "12.50", "4111111111111111", "1230");
+
+        client.BankCard_Credit_Or_Refund("MID", "KEY", "", "", "", "", "", "", "", "5555555555554444", "1230", "", "", "5.00", "", "", "", "", "", "", "", "", "", "", "");
+        Assert.Equal("4444", client.Last4Digit);
+        client.BankCard_Retail_Keyed_Sale_With_avs("MID", "KEY", "12.50", "378282246310005", "1230", "1 Main Street", "92618");
+        Assert.Equal("0005", client.Last4Digit);
+    }
+
+    [Fact]
     public void CreditWithNoCorrespondingSaleBecomesAVoidOfTheSameReference()
     {
         var client = new SY058SPS.SY058SPS();
@@ -111,6 +126,52 @@ public class SY058SPSTests : IClassFixture<GatewayStandIn>
         string[] result = new SY058SPS.SY058SPS().View_Settled_Batch_Summary("MID", "KEY", "01/01/2024", "01/31/2024", true, false);
 
         Assert.Equal(new[] { "MID", "01/01/2024", "01/31/2024", "true", "false" }, result);
+    }
+
+    // A report of two rows, served by a listener of the test's own (the stand-in answers reports
+    // with one row): the array holds both rows' fields, row after row.
+    [Fact]
+    public void ReportReturnsTheFieldsOfEveryRow()
+    {
+        var table = new DataTable("Table1");
+        table.Columns.Add("BATCH");
+        table.Columns.Add("NET");
+        table.Rows.Add("1", "10.00");
+        table.Rows.Add("2", "20.00");
+        var ds = new DataSet("NewDataSet");
+        ds.Tables.Add(table);
+        var listener = new HttpListener();
+        string url = "http://127.0.0.1:" + GatewayStandIn.FreePort() + "/";
+        listener.Prefixes.Add(url);
+        listener.Start();
+        listener.BeginGetContext(r =>
+        {
+            HttpListenerContext ctx = listener.EndGetContext(r);
+            var body = new StringWriter();
+            using (XmlWriter w = XmlWriter.Create(body, new XmlWriterSettings { OmitXmlDeclaration = true }))
+            {
+                w.WriteStartElement("soap", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/");
+                w.WriteStartElement("soap", "Body", "http://schemas.xmlsoap.org/soap/envelope/");
+                w.WriteStartElement("VIEW_SETTLED_BATCH_SUMMARY_90Response", "https://www.sagepayments.net/web_services/vterm_extensions/REPORTING");
+                w.WriteStartElement("VIEW_SETTLED_BATCH_SUMMARY_90Result", "https://www.sagepayments.net/web_services/vterm_extensions/REPORTING");
+                ds.WriteXmlSchema(w);
+                ds.WriteXml(w, XmlWriteMode.DiffGram);
+            }
+            byte[] bytes = Encoding.UTF8.GetBytes(body.ToString());
+            ctx.Response.ContentType = "text/xml; charset=utf-8";
+            ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
+            ctx.Response.Close();
+        }, null);
+        GatewayStandIn.PointAt(url);
+        try
+        {
+            Assert.Equal(new[] { "1", "10.00", "2", "20.00" }, new SY058SPS.SY058SPS().View_Settled_Batch_Summary_90("MID", "KEY"));
+        }
+        finally
+        {
+            GatewayStandIn.PointAt(gateway.Url);
+            listener.Close();
+        }
     }
 
     [Fact]
