@@ -1,8 +1,7 @@
 Imports System.Data.SqlServerCe
 
 ''' <summary>
-''' Access to the company list (BLL.Schemas.SY_Company). Its caller only constructs it; no member
-''' of it is called anywhere yet.
+''' Access to the company list (BLL.Schemas.SY_Company) for one company.
 ''' </summary>
 Public Class SYCompanyDB
     Private _con As SqlCeConnection

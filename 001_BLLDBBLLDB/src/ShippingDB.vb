@@ -1,8 +1,7 @@
 Imports System.Data.SqlServerCe
 
 ''' <summary>
-''' Ship-via and ship-to access for one company. Its callers only construct it; no member of it is
-''' called anywhere yet.
+''' Ship-via and ship-to access for one company.
 ''' </summary>
 Public Class ShippingDB
     Private _con As SqlCeConnection

@@ -203,9 +203,9 @@ Public Module general
             ErrorMsg = "at least one '.'"
             Return False
         End If
-        ' The first '.' must come at least two positions after the '@'. With '@' at position 2,
-        ' the first '.' must be at 4 or later.
-        If InStr(email, "@") + 2 > InStr(email, ".") Then
+        ' The first '.' after the '@' must come at least two positions after it. With '@' at
+        ' position 2, that '.' must be at 4 or later.
+        If InStr(email, "@") + 2 > InStr(InStr(email, "@"), email, ".") Then
             ErrorMsg = "a character must exist between '@' and '.'"
             Return False
         End If

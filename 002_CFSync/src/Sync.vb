@@ -175,6 +175,7 @@ Class Sync
         Dim stcCmd As SqlCeCommand = Nothing
 
         strException = Nothing
+        strLastTableAccessed = ""
         Try
             If Len(strTableName) > 32 Then
                 strException = INVALID_DATABASE & "^" & "Table name " & strTableName & " is too long." & "^" & FAILED_KEY
@@ -295,6 +296,7 @@ Class Sync
         Dim stcCmd As SqlCeCommand = Nothing
 
         strException = Nothing
+        strLastTableAccessed = ""
 
         'Make sure database is closed
         Try

@@ -81,6 +81,7 @@ Partial Class FormAbout
         '
         'FormAbout
         '
+        Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.Controls.Add(Me.picLogo)
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.lblVersionLabel)

@@ -77,6 +77,7 @@ Partial Class ServerSettings
         '
         'ServerSettings
         '
+        Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.Controls.Add(Me.btnTest)
         Me.Controls.Add(Me.tbxServerPort)
         Me.Controls.Add(Me.tbxServerAddress)

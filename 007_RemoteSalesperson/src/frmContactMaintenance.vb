@@ -347,9 +347,12 @@ Public Class frmContactMaintenance
     Private Sub iplSIP_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles iplSIP.EnabledChanged
         Try
             If iplSIP.Enabled = False Then
-                ' Hiding the panel only restores the saved main height; the docking changes made
-                ' when it was shown are left as they are.
+                ' Hiding the panel restores the saved heights; the docking changes made when it
+                ' was shown are left as they are. The fields panel's own height is set back too, so
+                ' that the next undocking starts from it: Mono then puts back the height set last
+                ' without resizing the panel's window.
                 pnlMain.Height = pnlMainHeight
+                pnlMiddle.Height = pnlMidHeight
 
             Else
                 pnlMiddle.Dock = DockStyle.None

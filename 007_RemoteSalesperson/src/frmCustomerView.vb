@@ -144,9 +144,12 @@ Public Class frmCustomerView
         Try
             If Me.Visible Then
                 If iplSIP.Enabled = False Then
-                    ' Hiding the panel restores only pnlMain's height. The tab refills it through
-                    ' Fill docking.
+                    ' Hiding the panel restores the saved heights. The tab refills pnlMain through
+                    ' Fill docking; its own height is set back too, so that the next undocking
+                    ' starts from it: Mono then puts back the height set last without resizing the
+                    ' tab's window.
                     Me.pnlMain.Height = pnlMainHeight
+                    Me.tabCustomer.Height = pnlTabCustomerHeight
                 Else
                     ' Docking is switched off so the heights can be set by hand, then restored so
                     ' the top and bottom panels keep their place. Example: pnlMain 268, tab 175,

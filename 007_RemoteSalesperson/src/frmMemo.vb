@@ -94,9 +94,10 @@ Public Class frmMemo
         ' Marks the form as closing; formStateHandler has no case for 10.
         _formState = 10
         Try
-            ' CloseApp runs only when the close did not come through the GUI. Errors are ignored
+            ' CloseApp runs only when the close did not come through the GUI. A pop-up memo is
+            ' modal: showAutoMemo runs CloseApp once its dialog has returned. Errors are ignored
             ' so closing always goes on.
-            If Not ClosedByGUI Then
+            If Not ClosedByGUI And Not Me.Modal Then
                 CloseApp()
             End If
         Catch ex As Exception

@@ -37,10 +37,12 @@ Public Class frmOrderEntry
             If Not BLLDB.BLLDB.general.TableExists(COMPANY & SEP & BLLDB.BLLDB.OrderLinesDB.TBL_TEMPSODETAIL, dbConnection) Then
                 _OrderLinesDB.createTempSODetailTable()
             End If
-            ' A saved order opened from the list brings its lines into the temp table. A resumed
-            ' order already has them there.
+            ' A saved order opened from the list brings its lines into the temp table, marked
+            ' Modified so that Accept writes them all back for upload. A resumed order already has
+            ' them there.
             If _OrderLinesDB.Count(_header.SalesOrderNo, True) = 0 And _OrderLinesDB.Count(_header.SalesOrderNo, False) > 0 Then
                 For Each line As SO_SalesOrderDetail.SO_SalesOrderDetailRow In _OrderLinesDB.GetLineDetails(_header.SalesOrderNo, "000", 0, False).Rows
+                    line.Modified = True
                     _OrderLinesDB.SaveToTempTbl(line)
                 Next
             End If

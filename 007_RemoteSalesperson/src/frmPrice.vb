@@ -69,8 +69,9 @@ Public Class frmPrice
 
     ''' <summary>
     ''' Unit price for the given quantity as of today, using the same customer, price level and
-    ''' FoundType as the header. Any exception gives 0, so a row then shows a zero price instead of
-    ''' an error.
+    ''' FoundType as the header. The quantity is in stock units, as the breaks are, so its break is
+    ''' found at factor 1 and the price is then that of a sales unit. Any exception gives 0, so a
+    ''' row then shows a zero price instead of an error.
     ''' </summary>
     Private Function calcUnitPrice(ByVal Qty As Decimal) As Decimal
         Dim Price As Decimal
@@ -81,8 +82,8 @@ Public Class frmPrice
 
             Price = _ItemPriceDB.RegularItemPrice( _
                      _Item, _Customer.ARDivisionNo, _
-                     _Customer.CustomerNo, _PriceLevel, _Item.SalesUMConvFctr, _
-                     Qty, TransDate, "", FoundType)
+                     _Customer.CustomerNo, _PriceLevel, 1, _
+                     Qty, TransDate, "", FoundType) * _Item.SalesUMConvFctr
 
         Catch ex As Exception
 

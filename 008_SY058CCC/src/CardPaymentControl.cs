@@ -1299,7 +1299,8 @@ namespace SY058CCC
         }
 
         /// <summary>
-        /// Resets isSwipe so the next entry is treated as typed until a swipe is detected again.
+        /// Resets isSwipe and the swipe result so the next entry is treated as typed until a swipe
+        /// is detected again.
         /// </summary>
         private void clearPartialFields()
         {
@@ -1308,6 +1309,7 @@ namespace SY058CCC
             enableFields();
             SetControlFocus();
             isSwipe = false;
+            isSwipeRes = false;
         }
 
         /// <summary>
@@ -1987,8 +1989,7 @@ namespace SY058CCC
                     }
                 }
             }
-            // isSwipeRes is only ever set to true in this class, and isSwipe copies it on every
-            // call.
+            // isSwipeRes stays true until clearPartialFields resets it; isSwipe copies it.
             isSwipe = isSwipeRes;
             return isSwipeRes;
         }

@@ -1,7 +1,5 @@
 Option Explicit On
 
-Imports System.Windows.Forms
-
 ''' <summary>
 ''' The Edit menu of the device screens: Undo, Cut, Copy, Paste, Clear and Select All, acting on
 ''' the text box that has the focus.
@@ -21,6 +19,7 @@ Public Module EditMenu
     ''' </summary>
     Public Sub CreateMenu(ByVal frm As Form, ByVal mnuMain As MainMenu, ByVal intPosition As Integer)
         Dim mnuEdit As MenuItem
+        Dim mnuCommand As MenuItem
 
         If intPosition < mnuMain.MenuItems.Count AndAlso mnuMain.MenuItems(intPosition).Text = EDIT_MENU_TEXT Then
             mnuEdit = mnuMain.MenuItems(intPosition)
@@ -33,15 +32,23 @@ Public Module EditMenu
         End If
 
         mnuEdit.MenuItems.Clear()
-        mnuEdit.MenuItems.Add(New MenuItem("Undo", Sub() EditCommand(frm, "Undo")))
-        mnuEdit.MenuItems.Add(New MenuItem("-"))
-        mnuEdit.MenuItems.Add(New MenuItem("Cut", Sub() EditCommand(frm, "Cut")))
-        mnuEdit.MenuItems.Add(New MenuItem("Copy", Sub() EditCommand(frm, "Copy")))
-        mnuEdit.MenuItems.Add(New MenuItem("Paste", Sub() EditCommand(frm, "Paste")))
-        mnuEdit.MenuItems.Add(New MenuItem("Clear", Sub() EditCommand(frm, "Clear")))
-        mnuEdit.MenuItems.Add(New MenuItem("-"))
-        mnuEdit.MenuItems.Add(New MenuItem("Select All", Sub() EditCommand(frm, "SelectAll")))
+        For Each strCommand As String In New String() {"Undo", "-", "Cut", "Copy", "Paste", "Clear", "-", "Select All"}
+            mnuCommand = New MenuItem(strCommand)
+            If strCommand <> "-" Then
+                AddHandler mnuCommand.Click, AddressOf mnuCommand_Click
+            End If
+            mnuEdit.MenuItems.Add(mnuCommand)
+        Next
         mnuEdit.Tag = frm
+    End Sub
+
+    ''' <summary>
+    ''' Runs the clicked item's command on the form whose Edit menu holds it (the menu's Tag).
+    ''' </summary>
+    Private Sub mnuCommand_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Dim mnuCommand As MenuItem = CType(sender, MenuItem)
+
+        EditCommand(CType(CType(mnuCommand.Parent, MenuItem).Tag, Form), mnuCommand.Text)
     End Sub
 
     ''' <summary>
@@ -71,7 +78,7 @@ Public Module EditMenu
                     If Not .ReadOnly Then .Paste()
                 Case "Clear"
                     If Not .ReadOnly Then .SelectedText = ""
-                Case "SelectAll"
+                Case "Select All"
                     .SelectAll()
             End Select
         End With

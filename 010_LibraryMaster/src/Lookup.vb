@@ -1,8 +1,6 @@
 Option Explicit On
 
-Imports System.Collections.Generic
 Imports System.Data.SqlServerCe
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' A modeless pick list of a table's rows on the device database. The caller sets the table, up
@@ -170,7 +168,7 @@ Public Class Lookup
             Next
             For intIndex = 0 To _Columns.Count - 1
                 If Not IsHiddenColumn(intIndex) Then
-                    lvwList.Columns.Add(IIf(colCaptions.ContainsKey(_Columns(intIndex)), colCaptions(_Columns(intIndex)), _Columns(intIndex)), 60)
+                    lvwList.Columns.Add(If(colCaptions.ContainsKey(_Columns(intIndex)), colCaptions(_Columns(intIndex)), _Columns(intIndex)), 60)
                 End If
             Next
             SizeColumns()

@@ -1,6 +1,5 @@
 Option Explicit On
 
-Imports System.Collections.Generic
 Imports System.Data.SqlServerCe
 
 ''' <summary>

@@ -15,7 +15,9 @@
 //     Every later call carries the device's answer to the previous command (its name in slot 0, the
 //     returned params in slot 1, an error "code^message^key" in slot 3); it is printed, and the next
 //     script command is sent back in slots 0 and 1, with slots 2 to 7 echoed as received.
-//     When the script runs out, "ENDSYNC 0~,~" is sent.
+//     When the script runs out, "ENDSYNC 0~,~" is sent. When the device answers SYNCINIT with a
+//     count of running copies of the application other than 0, the sync ends there: "ENDSYNC 1~,~"
+//     is sent with a message that the application must be closed first.
 //   ht_testserver.test(x)  answers 1 (the settings dialog's Test button).
 //
 // Script format (plain text, one command to a line):
@@ -170,7 +172,13 @@ class SyncServer
                 Console.WriteLine("<- {0} answered: {1}", values[0], values[1]);
                 if (values[3] != "") Console.WriteLine("<- {0} error: {1}", values[0], values[3]);
             }
-            command = next < script.Count ? script[next++] : new[] { "ENDSYNC", "0~,~" };
+            string[] answer = values[1].Split(new[] { "~,~" }, StringSplitOptions.None);
+            if (values[0] == "SYNCINIT" && answer.Length > 1 && answer[1] != "0")
+            {
+                next = script.Count;
+                command = new[] { "ENDSYNC", "1~,~Close " + answer[0] + " on the device, then synchronize again." };
+            }
+            else command = next < script.Count ? script[next++] : new[] { "ENDSYNC", "0~,~" };
             Console.WriteLine("-> {0} {1}", command[0], command[1]);
         }
         var sb = new StringBuilder();

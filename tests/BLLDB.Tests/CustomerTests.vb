@@ -80,6 +80,8 @@ Public Class CustomerTests
     <InlineData("", "1234", "", "Zip: Length less than to 5")>
     <InlineData("", "12345-67890", "", "Zip: Length greater than 10")>
     <InlineData("", "", "a@.com", "EmailAddress: a character must exist between '@' and '.'")>
+    <InlineData("", "", "bob.white@abchardware.com", "")>
+    <InlineData("", "", "bob.white@abchardware", "EmailAddress: a character must exist between '@' and '.'")>
     <InlineData("", "", "a@bc..com", "EmailAddress: no consecutive '.'")>
     Public Sub ChecksStateZipAndEmail(ByVal state As String, ByVal zip As String, ByVal email As String, ByVal message As String)
         Dim customer As AR_Customer.AR_CustomerDataSetRow = New CustomerDB(dbConnection, "").GetCustomer("01", "ABC")

@@ -61,7 +61,8 @@ Public Class CommandLineSyncTests
 
     ' Counts come back in their slots; the upload keeps the right table's key after another table was
     ' written, starts again after CLEARMODIFIEDBITS, and sends dates as YYYYMMDD even with a time.
-    ' A table whose columns are not in wire order (B) is written and updated field by field.
+    ' A table whose columns are not in wire order (B) is written and updated field by field, and a
+    ' table dropped and created again in the same sync is written in its new layout.
     <Fact>
     Public Sub UploadAndCountsAcrossTablesAndPasses()
         Dim serverOut As New StringBuilder()
@@ -81,6 +82,10 @@ Public Class CommandLineSyncTests
             "DIRECTSQL UPDATE " & table & " SET Modified=1, LastSold='2024-01-02 15:04:05' WHERE AAItemCode='K1'",
             "GETMODIFIEDRECORDS " & table & "~,~0~,~",
             "DELETETABLE " & table,
+            "CREATETABLE " & table & "~,~STRING:AAKey(10)~;~STRING:City(20)~;~STRING:Name(20)~,~0",
+            "WRITERECORDS " & table & "~,~C003~.~Boston~.~Gamma~,~~,~0~,~0~,~0",
+            "READRECORDS " & table & "~,~C003~,~",
+            "DELETETABLE " & table,
             "DELETETABLE " & table & "B",
             "ENDSYNC 0~,~")
         Try
@@ -97,6 +102,7 @@ Public Class CommandLineSyncTests
         Assert.Contains("<- READRECORDS answered: " & table & "B~,~B1~,~4~.~20240106~.~B1", log)
         Assert.Contains("<- CLEARMODIFIEDBITS answered: " & table & "~,~0~,~2", log)
         Assert.Contains("<- GETMODIFIEDRECORDS answered: " & table & "~,~1~,~True~.~5~.~2.5~.~20240102~.~K1~.~Widget" & vbLf, log)
+        Assert.Contains("<- READRECORDS answered: " & table & "~,~C003~,~C003~.~Boston~.~Gamma", log)
         Assert.DoesNotContain("error:", log)
     End Sub
 
@@ -125,18 +131,20 @@ Public Class CommandLineSyncTests
         Assert.DoesNotContain("after endsync", log)
     End Sub
 
-    ' A command the device cannot carry out, or a server that is not there, aborts the sync: the
-    ' message goes to syncLog.txt beside the program and to its output, and no further call is made.
+    ' A command the device cannot carry out, a program of the sync's that is running (the server
+    ' then ends the sync), or a server that is not there, aborts the sync: the message goes to
+    ' syncLog.txt beside the program and to its output, and no further command is carried out.
     <Theory>
     <InlineData("bad command", "Conversion from string ""many""")>
+    <InlineData("program running", "Close SyncServer on the device")>
     <InlineData("server gone", "Connection refused")>
     Public Sub FailedSyncIsAbortedAndLogged(ByVal kind As String, ByVal message As String)
         Dim serverOut As New StringBuilder()
         Dim port As Integer = FreePort()
         Dim server As Process = Nothing
-        If kind = "bad command" Then
+        If kind <> "server gone" Then
             server = StartServer(port, serverOut,
-                "SYNCINIT " & table & "~,~",
+                "SYNCINIT " & If(kind = "program running", "SyncServer", table) & "~,~",
                 "WRITERECORDS " & table & "~,~~,~~,~many~,~0~,~0",
                 "DELETETABLE " & table,
                 "ENDSYNC 0~,~")

@@ -30,31 +30,17 @@ Public Class OrderEntryTests
         Return gui
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal form As Form, ByVal name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>Raises LostFocus, as leaving the box does.</summary>
-    Private Shared Sub Leave(ByVal box As Control)
-        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
-    End Sub
-
     ''' <summary>
     ''' Presses New on order entry; once the modal order lines screen is up, fills it and presses
     ''' its Accept.
     ''' </summary>
     Private Shared Sub AddLine(ByVal gui As GUIProcessor, ByVal fill As Action(Of frmOrderLines))
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 If gui.Orderlines IsNot Nothing AndAlso gui.Orderlines.Visible Then
-                                     tmr.Stop()
-                                     fill(gui.Orderlines)
-                                     Find(Of Button)(gui.Orderlines, "btnAccept").PerformClick()
-                                 End If
-                             End Sub
-        tmr.Start()
-        Find(Of Button)(gui.OrderEntry, "btnNewLine").PerformClick()
-        tmr.Dispose()
+        WhileShown(Function() gui.Orderlines,
+                   Sub(lines)
+                       fill(CType(lines, frmOrderLines))
+                       Find(Of Button)(lines, "btnAccept").PerformClick()
+                   End Sub,
+                   Sub() Find(Of Button)(gui.OrderEntry, "btnNewLine").PerformClick())
     End Sub
 
     <Fact>
@@ -121,6 +107,58 @@ Public Class OrderEntryTests
         Assert.Equal("Call first", shown.Rows(1)("CommentText"))
         Assert.Equal("99.00", Find(Of TextBox)(gui.OrderEntry, "txtNetTotal").Text)
         Assert.Equal(2, New OrderLinesDB(Con, "").Count("0000041", True))
+
+        ' Accepted unchanged, the order goes back with all its lines marked for upload.
+        Find(Of Button)(gui.OrderEntry, "btnAccept").PerformClick()
+        Assert.Equal(2, Scalar("SELECT count(*) FROM SO_SalesOrderDetail_HTMS WHERE SalesOrderNo = '0000041' AND Modified = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub TheWarehouseLookupListsTheItemsWarehousesAndFillsTheLine()
+        Exec("INSERT INTO IM_ItemWarehouse_HTMS(AAAAAAAAAAAAAAAAAA, ItemNumber, WhseCode) VALUES ('WIDGET001', 'WIDGET', '001')")
+        Exec("INSERT INTO IM_ItemWarehouse_HTMS(AAAAAAAAAAAAAAAAAA, ItemNumber, WhseCode) VALUES ('WIDGET002', 'WIDGET', '002')")
+        Dim gui As GUIProcessor = StartProgram()
+        gui.showOrderList()
+        Find(Of Button)(gui.OrderList, "btnNewOrder").PerformClick()
+        TypeInto(Find(Of TextBox)(gui.OrderEntry, "txtCustomerNo"), "01BAY")
+        Leave(Find(Of TextBox)(gui.OrderEntry, "txtCustomerNo"))
+        Dim listed As String() = Nothing
+        Dim warehouse As String = Nothing
+        AddLine(gui, Sub(lines)
+                         Dim item As TextBox = Find(Of TextBox)(lines, "txtItemNo")
+                         item.Text = "WIDGET"
+                         Leave(item)
+                         ' The lookup button is a picture box.
+                         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Find(Of PictureBox)(lines, "btnWhseLookup"), New Object() {EventArgs.Empty})
+                         Dim lookup As LibraryMaster.Lookup = Application.OpenForms.OfType(Of LibraryMaster.Lookup)().FirstOrDefault(Function(f) f.Visible)
+                         If lookup IsNot Nothing Then
+                             Dim list As ListView = Find(Of ListView)(lookup, "lvwList")
+                             listed = list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                             list.Items(1).Selected = True
+                             Find(Of Button)(lookup, "btnSelect").PerformClick()
+                         End If
+                         warehouse = Find(Of TextBox)(lines, "txtWhse").Text
+                     End Sub)
+
+        Assert.Equal({"001", "002"}, listed)
+        Assert.Equal("002", warehouse)
+    End Sub
+
+    ' The Pricing screen lists each break's price per sales unit; the breaks count stock units.
+    <Fact>
+    Public Sub ThePriceScreenPricesEachBreakInStockUnits()
+        Exec("UPDATE CI_Item_HTMS SET SalesUMConvFctr = 4 WHERE ItemCode = 'WIDGET'")
+        Dim gui As GUIProcessor = StartProgram()
+        Dim prices As String() = Nothing
+        WhileShown(Function() gui.Price,
+                        Sub(screen)
+                            prices = Find(Of ListView)(screen, "lsvPrice").Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(3).Text).ToArray()
+                            gui.ClosePrice()
+                        End Sub,
+                        Sub() gui.showPrice(New CIITEMDB(Con, "").GetItem("WIDGET"), New CustomerDB(Con, "").GetCustomer("01", "ABC")))
+
+        ' Breaks 10, 50 and 999999 at 8, 7 and 6.5 a unit, for 4 units a sales unit.
+        Assert.Equal({"32.00", "28.00", "26.00"}, prices)
     End Sub
 
     <Fact>

@@ -157,4 +157,23 @@ Public Class XmlRpcClientTests
         Assert.Equal("8080", saved.Port)
     End Sub
 
+    ' The settings dialog with saved settings, and its About box, are laid out for the device's
+    ' screen: their buttons lie inside the window.
+    <Fact>
+    Public Sub SettingsDialogAndAboutShowTheirButtons()
+        WriteSettings("127.0.0.1")
+        Dim client As New Pvx_Xml_RPCLib.WebClient(_settingsFile)
+        client.DisplaySettings()
+        Dim settings As ServerSettings = Application.OpenForms.OfType(Of ServerSettings)().Last()
+        settings.Menu.MenuItems(0).MenuItems(0).PerformClick()
+        Dim about As FormAbout = Application.OpenForms.OfType(Of FormAbout)().Last()
+        Try
+            Assert.InRange(settings.Controls.OfType(Of Button)().Single().Bottom, 0, settings.ClientSize.Height)
+            Assert.InRange(about.Controls.OfType(Of Button)().Single().Bottom, 0, about.ClientSize.Height)
+        Finally
+            about.Dispose()
+            settings.Dispose()
+        End Try
+    End Sub
+
 End Class

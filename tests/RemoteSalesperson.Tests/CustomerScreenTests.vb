@@ -193,4 +193,53 @@ Public Class CustomerScreenTests
         Assert.Equal(Today.ToString("yyyyMMdd"), New MemoDB(Con, "").GetMemo("01", "ABC", "NOTE").MemoDate)
     End Sub
 
+    ' Closing the pop-up memo by its window's close ends the program: Sub Main's Application.Run
+    ' returns.
+    <Fact>
+    Public Sub ClosingThePopUpMemoByItsWindowEndsTheProgram()
+        Dim ui As New Threading.Thread(Sub()
+                                 Dim gui As GUIProcessor = StartProgram()
+                                 Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+                                 AddHandler tmr.Tick, Sub()
+                                                          tmr.Stop()
+                                                          WhileShown(Function() gui.Memo, Sub(memo) memo.Close(), Sub() TypeCustomer(gui, "01abc"))
+                                                      End Sub
+                                 tmr.Start()
+                                 Application.Run(gui)
+                             End Sub)
+        ui.IsBackground = True
+        ui.SetApartmentState(Threading.ApartmentState.STA)
+        ui.Start()
+        Assert.True(ui.Join(30000), "the program did not end")
+    End Sub
+
+    ' After the soft keyboard opens a second time, the fields still end above the buttons, on the
+    ' customer screen and on the contact screen.
+    <Fact>
+    Public Sub TheKeyboardOpeningAgainLeavesTheButtonsUncovered()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       LoadAbc(gui)
+                       For Each field As String In {"txtCustomerNo", "txtAddress1", "txtCustomerNo"}
+                           Find(Of TextBox)(gui.Customer, field).Focus()
+                           Application.DoEvents()
+                       Next
+                       Dim tab As Control = Find(Of Control)(gui.Customer, "tabCustomer")
+                       Assert.InRange(tab.Top + WindowHeight(tab), 0, Find(Of Control)(gui.Customer, "pnlBottom").Top)
+
+                       Dim fieldsEnd, buttonsTop As Integer
+                       OpenContacts(gui, Sub(contacts)
+                                             For Each field As String In {"txtContactCode", "txtContactTitle", "txtContactCode"}
+                                                 Find(Of TextBox)(contacts, field).Focus()
+                                                 Application.DoEvents()
+                                             Next
+                                             Dim fields As Control = Find(Of Control)(contacts, "pnlMiddle")
+                                             fieldsEnd = fields.Top + WindowHeight(fields)
+                                             buttonsTop = Find(Of Control)(contacts, "pnlBottom").Top
+                                             contacts.Close()
+                                         End Sub)
+                       Assert.InRange(fieldsEnd, 0, buttonsTop)
+                   End Sub)
+    End Sub
+
 End Class

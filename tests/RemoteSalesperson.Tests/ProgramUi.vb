@@ -72,6 +72,12 @@ Public Module ProgramUi
         GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The height of the control's own window, as Mono last sized it on the display.</summary>
+    Public Function WindowHeight(ByVal ctl As Control) As Integer
+        Dim hwnd As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd")
+        Return CInt(hwnd.GetProperty("Height").GetValue(hwnd.GetMethod("ObjectFromHandle").Invoke(Nothing, New Object() {ctl.Handle})))
+    End Function
+
     ''' <summary>
     ''' While the modal screen that open() shows is up, work() acts on it; it must close it.
     ''' </summary>

@@ -249,6 +249,24 @@ public class SY058CCCTests : IClassFixture<StandIn>
     }
 
     [Fact]
+    public void CardTypedAfterADeclinedSwipeIsSentAsTyped()
+    {
+        CardPaymentControl card = Host();
+        TypeAsReader(card, "txtCardNumber", SwipedCard);
+        Enter(card, "txtZipCode", "92618");
+        Authorize(card);
+        standIn.TakeCalls();
+
+        // Typed by hand, with Enter in the card box.
+        TypeAsReader(card, "txtCardNumber", "4111111111111111");
+        EnterKeyedCard(card, "4111111111111111");
+        Authorize(card);
+
+        Assert.False(card.wasSwiped);
+        Assert.Contains("TRANSACTION_PROCESSING BANKCARD_SALE", standIn.TakeCalls());
+    }
+
+    [Fact]
     public void ApprovedSwipeReportsTheTracksLast4Digits()
     {
         CardPaymentControl card = Host();

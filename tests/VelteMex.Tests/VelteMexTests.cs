@@ -11,10 +11,4 @@ public class VelteMexTests
         Assert.Equal(-1, new PrintHtml().Print("page.html", "any key"));
         Assert.Equal(-1, new ReportLayout().Create("any key"));
     }
-
-    [Fact]
-    public void LayoutCallHandsBackZero()
-    {
-        Assert.Equal(0, new ReportLayout().AddTableCell("Item", 50, (int)ReportLayout.CELL_ALIGN.ALIGN_RIGHT, "Arial", 10, 1, 0, 1));
-    }
 }

@@ -2,7 +2,7 @@ namespace SY058CCC.Properties {
     
     // The URL of the licence web service that wsmelvoria calls. The host program's .config sets it
     // under <applicationSettings><SY058CCC.Properties.Settings>. The default is the service's
-    // namespace; its address is not recorded in this project.
+    // namespace.
     [global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "9.0.0.0")]
     internal sealed partial class Settings : global::System.Configuration.ApplicationSettingsBase {

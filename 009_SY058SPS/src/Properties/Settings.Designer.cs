@@ -2,7 +2,7 @@ namespace SY058SPS.Properties {
     
     // The service URLs the four web service clients read. A program's .config sets them under
     // <applicationSettings><SY058SPS.Properties.Settings> (see examples/SY058SPS.Example). The defaults
-    // name the gateway host the code names; the services' own addresses are not recorded here.
+    // name the gateway host the code names.
     [global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "9.0.0.0")]
     public sealed partial class Settings : global::System.Configuration.ApplicationSettingsBase {
