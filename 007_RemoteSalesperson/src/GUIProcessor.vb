@@ -256,16 +256,10 @@ Inherits System.Windows.Forms.Form
         Dim i As Integer
         Try
             ' Each auto memo is shown modally in turn, in a new form that replaces Memo. An empty
-            ' table shows nothing, and an error skips the remaining memos. A memo closed other
-            ' than through closeAutoMemo (its window's close) ends the program, here rather than
-            ' inside the dialog, whose own message loop an Application.Exit would end instead.
+            ' table shows nothing, and an error skips the remaining memos.
             For i = 0 To autoMemos.Rows.Count - 1
                 Memo = New frmMemo(customer, autoMemos.Rows(i))
                 Memo.ShowDialog()
-                If Not Memo Is Nothing Then
-                    RemoteSalesperson.Main.CloseApp()
-                    Exit Sub
-                End If
             Next
         Catch ex As Exception
             MsgBox("There is a problem loading Memo", MsgBoxStyle.Critical, "Error")

@@ -113,8 +113,26 @@ Module Main
         IMOptionsDB = Nothing
         DivisionDB = Nothing
         ' Application.Exit closes the remaining screens; their Closing handlers must not start
-        ' CloseApp again.
+        ' CloseApp again. Under Mono, an Exit from inside a modal screen's message loop ends only
+        ' that loop, and the program's own loop then runs on with no screen; so the timer runs
+        ' it from the program's loop, once the modal screens are closed.
         ClosedByGUI = True
+        Dim tmrExit As New Timer With {.Interval = 10}
+        AddHandler tmrExit.Tick, AddressOf tmrExit_Tick
+        tmrExit.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Closes one modal screen a tick, which ends its message loop; with none left, exits.
+    ''' </summary>
+    Private Sub tmrExit_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each frmOpen As Form In Application.OpenForms
+            If frmOpen.Modal Then
+                frmOpen.Close()
+                Exit Sub
+            End If
+        Next
+        CType(sender, Timer).Dispose()
         Application.Exit()
     End Sub
 

@@ -94,10 +94,9 @@ Public Class frmMemo
         ' Marks the form as closing; formStateHandler has no case for 10.
         _formState = 10
         Try
-            ' CloseApp runs only when the close did not come through the GUI. A pop-up memo is
-            ' modal: showAutoMemo runs CloseApp once its dialog has returned. Errors are ignored
+            ' CloseApp runs only when the close did not come through the GUI. Errors are ignored
             ' so closing always goes on.
-            If Not ClosedByGUI And Not Me.Modal Then
+            If Not ClosedByGUI Then
                 CloseApp()
             End If
         Catch ex As Exception

@@ -93,6 +93,9 @@ Public Class frmOrderEntry
     ''' </summary>
     Private Sub ShowLines()
         _lines = _OrderLinesDB.GetLineDetails(_header.SalesOrderNo, "000", 0, True)
+        ' Lines are added through New only: the read-only list offers no new row, so that a click
+        ' on an empty list does not start an edit of a row that does not exist.
+        _lines.DefaultView.AllowNew = False
         dgLines.DataSource = _lines
         _OrderListDB.CalcTotal(_header, 2)
         _OrderListDB.CalcTotalAmtSubjectToDiscount(_header, 2)
@@ -166,7 +169,8 @@ Public Class frmOrderEntry
 
     Private Sub dgLines_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgLines.MouseUp
         Try
-            If dgLines.CurrentRowIndex < 0 Then Exit Sub
+            ' An empty list may still report row 0 as current.
+            If dgLines.CurrentRowIndex < 0 Or dgLines.CurrentRowIndex >= _lines.Rows.Count Then Exit Sub
             GUI.showOrderLines(_lines.Rows(dgLines.CurrentRowIndex), _header)
             ShowLines()
         Catch ex As Exception

@@ -54,6 +54,13 @@ Public Class OrderEntryTests
         Next
         Assert.Equal("01-BAY", customer.Text)
         Leave(customer)
+        ' A click into the still empty lines list opens nothing and reports nothing.
+        Dim list As DataGrid = Find(Of DataGrid)(gui.OrderEntry, "dgLines")
+        Using boxes As New MessageBoxes()
+            GetType(Control).GetMethod("OnEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
+            GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Assert.Empty(boxes.Texts)
+        End Using
 
         AddLine(gui, Sub(lines)
                          Dim item As TextBox = Find(Of TextBox)(lines, "txtItemNo")

@@ -193,16 +193,31 @@ Public Class CustomerScreenTests
         Assert.Equal(Today.ToString("yyyyMMdd"), New MemoDB(Con, "").GetMemo("01", "ABC", "NOTE").MemoDate)
     End Sub
 
-    ' Closing the pop-up memo by its window's close ends the program: Sub Main's Application.Run
-    ' returns.
-    <Fact>
-    Public Sub ClosingThePopUpMemoByItsWindowEndsTheProgram()
+    ' Closing a modal screen, the pop-up memo or the price screen, by its window's close ends the
+    ' program: Sub Main's Application.Run returns.
+    <Theory>
+    <InlineData("memo")>
+    <InlineData("price")>
+    Public Sub ClosingAModalScreenByItsWindowEndsTheProgram(ByVal screen As String)
         Dim ui As New Threading.Thread(Sub()
                                  Dim gui As GUIProcessor = StartProgram()
                                  Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
                                  AddHandler tmr.Tick, Sub()
                                                           tmr.Stop()
-                                                          WhileShown(Function() gui.Memo, Sub(memo) memo.Close(), Sub() TypeCustomer(gui, "01abc"))
+                                                          If screen = "memo" Then
+                                                              WhileShown(Function() gui.Memo, Sub(memo) memo.Close(), Sub() TypeCustomer(gui, "01abc"))
+                                                          Else
+                                                              ' The price screen opens from the order lines screen, itself modal.
+                                                              LoadAbc(gui)
+                                                              Find(Of Button)(gui.Customer, "btnOrder").PerformClick()
+                                                              WhileShown(Function() gui.Orderlines,
+                                                                         Sub(lines)
+                                                                             Enter(Find(Of TextBox)(lines, "txtItemNo"), "WIDGET")
+                                                                             WhileShown(Function() gui.Price, Sub(price) price.Close(),
+                                                                                        Sub() lines.Menu.MenuItems(0).MenuItems(0).PerformClick())
+                                                                         End Sub,
+                                                                         Sub() Find(Of Button)(gui.OrderEntry, "btnNewLine").PerformClick())
+                                                          End If
                                                       End Sub
                                  tmr.Start()
                                  Application.Run(gui)
