@@ -7,8 +7,8 @@ namespace OposPINPad_1_5_Lib
     /// <summary>
     /// Default interface of the control: the members OPOSPINPadClass declares publicly. It is bound
     /// through IDispatch by DispId, as the events are. Its interface identifier follows the block of
-    /// the class and event identifiers. Property DispIds follow the OPOS numbering: common properties from 11, PIN pad properties from 50 in
-    /// type-library order.
+    /// the class and event identifiers. Property DispIds follow the OPOS numbering: common
+    /// properties from 11, PIN pad properties from 50 in type-library order.
     /// </summary>
     [ComImport, Guid("CCB90131-B81E-11D2-AB74-0040054C3719"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface IOPOSPINPad
