@@ -1291,6 +1291,8 @@ namespace SY058CCC
                 cleartext();
                 enableFields();
                 SetControlFocus();
+                isSwipe = false;
+                isSwipeRes = false;
             }
             else
             {
@@ -1989,7 +1991,8 @@ namespace SY058CCC
                     }
                 }
             }
-            // isSwipeRes stays true until clearPartialFields resets it; isSwipe copies it.
+            // isSwipeRes stays true until clearFields or clearPartialFields resets it; isSwipe
+            // copies it.
             isSwipe = isSwipeRes;
             return isSwipeRes;
         }

@@ -248,13 +248,26 @@ public class SY058CCCTests : IClassFixture<StandIn>
         Assert.Equal(new[] { "There was an error processing the credit card. Error details: Credit Card Declined(000002). Code:723043" }, messages);
     }
 
-    [Fact]
-    public void CardTypedAfterADeclinedSwipeIsSentAsTyped()
+    // After a swipe the fields open again when the swipe is declined, or when the host calls
+    // clearFields to start over.
+    [Theory]
+    [InlineData(false)]
+    [InlineData(true)]
+    public void CardTypedAfterADeclinedSwipeIsSentAsTyped(bool hostClears)
     {
         CardPaymentControl card = Host();
         TypeAsReader(card, "txtCardNumber", SwipedCard);
-        Enter(card, "txtZipCode", "92618");
-        Authorize(card);
+        if (hostClears)
+        {
+            // clearFields empties the payment type too, so the host sets it again.
+            card.clearFields();
+            card.CreditCardType = "NOT ASSIGNED";
+        }
+        else
+        {
+            Enter(card, "txtZipCode", "92618");
+            Authorize(card);
+        }
         standIn.TakeCalls();
 
         // Typed by hand, with Enter in the card box.
