@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports LibraryMaster.Database
 Imports RemoteSalesperson
 
@@ -57,8 +56,8 @@ Public Class OrderEntryTests
         ' A click into the still empty lines list opens nothing and reports nothing.
         Dim list As DataGrid = Find(Of DataGrid)(gui.OrderEntry, "dgLines")
         Using boxes As New MessageBoxes()
-            GetType(Control).GetMethod("OnEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
-            GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Raise(list, "OnEnter", EventArgs.Empty)
+            Raise(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
             Assert.Empty(boxes.Texts)
         End Using
 
@@ -106,7 +105,7 @@ Public Class OrderEntryTests
         gui.showOrderList()
         Dim list As DataGrid = Find(Of DataGrid)(gui.OrderList, "dgOrderList")
         list.CurrentRowIndex = 0
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Raise(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
 
         Assert.Equal("0000041", Find(Of TextBox)(gui.OrderEntry, "txtOrderNo").Text)
         Dim shown As DataTable = Find(Of DataGrid)(gui.OrderEntry, "dgLines").DataSource
@@ -136,7 +135,7 @@ Public Class OrderEntryTests
                          item.Text = "WIDGET"
                          Leave(item)
                          ' The lookup button is a picture box.
-                         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Find(Of PictureBox)(lines, "btnWhseLookup"), New Object() {EventArgs.Empty})
+                         Raise(Find(Of PictureBox)(lines, "btnWhseLookup"), "OnClick", EventArgs.Empty)
                          Dim lookup As LibraryMaster.Lookup = Application.OpenForms.OfType(Of LibraryMaster.Lookup)().FirstOrDefault(Function(f) f.Visible)
                          If lookup IsNot Nothing Then
                              Dim list As ListView = Find(Of ListView)(lookup, "lvwList")

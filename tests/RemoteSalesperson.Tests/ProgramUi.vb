@@ -69,7 +69,12 @@ Public Module ProgramUi
 
     ''' <summary>Raises LostFocus, as leaving the box does.</summary>
     Public Sub Leave(ByVal box As Control)
-        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
+        Raise(box, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Calls the control's protected On... method, as the user's action does.</summary>
+    Public Sub Raise(ByVal ctl As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {e})
     End Sub
 
     ''' <summary>The height of the control's own window, as Mono last sized it on the display.</summary>
