@@ -443,6 +443,7 @@ Class Sync
                     'Translate the value changed earlier back to the Field Delimiter
                     strLine = GenericFunctions.Translate(strLine, FLD_DEL, Chr(142))
                     Dim arrFields() As String = strLine.Split(Chr(142))
+                    If Not cmdInsert Is Nothing Then cmdInsert.Dispose()
                     cmdInsert = Database.dbConnection.CreateCommand
                     strSQLCommand = "INSERT INTO " & strTableName & "(" & strInsertColNames & ") VALUES (" & strInsertQMarks & ")"
                     cmdInsert.CommandText = strSQLCommand
@@ -594,6 +595,7 @@ Class Sync
         Dim lngRowsAffected As Long
         Dim cmd As SqlCeCommand = Nothing
         Dim intIndex As Integer
+        Dim exInsert As Exception
 
         strException = Nothing
         strSQLCommand = ""
@@ -629,6 +631,8 @@ Class Sync
                     strUpdateStatement = strUpdateStatement & " WHERE " & strWhereClause
 
                     lngRowsAffected = 0
+                    exInsert = Nothing
+                    If Not cmd Is Nothing Then cmd.Dispose()
                     cmd = Database.dbConnection.CreateCommand
                     Try
                         strSQLCommand = strInsertStatement
@@ -637,13 +641,15 @@ Class Sync
                         lngRowsAffected = cmd.ExecuteNonQuery()
 
                     Catch ex As Exception
+                        exInsert = ex
                     End Try
 
-                    'Insert failed; try update
+                    'Insert failed; try update, and report the insert's error when no row was there to update
                     If lngRowsAffected = Nothing Then
                         strSQLCommand = strUpdateStatement
                         cmd.CommandText = strUpdateStatement
                         lngRowsAffected = cmd.ExecuteNonQuery()
+                        If lngRowsAffected = 0 And Not exInsert Is Nothing Then Throw exInsert
                     End If
                 End If
             Next
