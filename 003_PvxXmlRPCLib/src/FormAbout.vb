@@ -52,7 +52,7 @@ Public Class FormAbout
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

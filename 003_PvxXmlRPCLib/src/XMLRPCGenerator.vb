@@ -1,6 +1,7 @@
 Imports System
 Imports System.IO
 Imports System.Xml
+Imports System.Globalization
 
 ''' <summary>
 ''' Builds XML-RPC methodCall documents and reads methodResponse documents. Each request must follow
@@ -25,6 +26,8 @@ Public Class XMLRPCGenerator
     Private Const STRING_TAG As String = "string"
     Private Const DOUBLE_TAG As String = "double"
     Private Const DATE_TAG As String = "dateTime.iso8601"
+    ' XML-RPC's compact ISO 8601 form, e.g. 19980717T14:08:55.
+    Private Const ISO_DATE_FORMAT As String = "yyyyMMdd\THH:mm:ss"
     Private Const BASE64_TAG As String = "base64"
     Private Const PARAM_TAG As String = "param"
     'Windows xml server sends dates and integers a bit differently than .net server
@@ -112,11 +115,12 @@ Public Class XMLRPCGenerator
             value = node.LastChild.FirstChild.InnerText
 
         ElseIf isArray And Not isStruct Then
-            If node.FirstChild.HasChildNodes Then
-                type = node.FirstChild.FirstChild.Name
+            If node.Name = DATA_TAG Then
+                ' A nested array arrives as its data element.
+                type = ARRAY_TAG
             Else
-                ' Array items arrive as the type element itself, whose only child is text, so its
-                ' own name is the type.
+                ' Array items arrive as the type element itself, whose only child is text (none
+                ' for an empty string), so its own name is the type.
                 type = node.Name
             End If
 
@@ -139,8 +143,12 @@ Public Class XMLRPCGenerator
             Case STRING_TAG, BASE64_TAG
                 Return value
             Case DOUBLE_TAG
-                Return CDbl(value)
+                Return Double.Parse(value, CultureInfo.InvariantCulture)
             Case DATE_TAG
+                Dim dateValue As DateTime
+                If DateTime.TryParseExact(value, ISO_DATE_FORMAT, CultureInfo.InvariantCulture, DateTimeStyles.None, dateValue) Then
+                    Return dateValue
+                End If
                 Return CDate(value)
             Case ARRAY_TAG
                 Return GetArray(node)
@@ -174,16 +182,16 @@ Public Class XMLRPCGenerator
         ' The array length equals the number of value elements, and every element is typed Object.
         valueArray = Array.CreateInstance(GetType(Object), TopChildren.Count)
         For Each topChild As XmlNode In TopChildren
-            ' does the Top-level node have children?
-            If topChild.FirstChild.FirstChild.HasChildNodes Then
-                ' get the array, and set that as toplevel node
+            ' is the Top-level node an array?
+            If topChild.FirstChild.Name = ARRAY_TAG Then
+                ' get the array's data, and set that as toplevel node
                 topChild = topChild.FirstChild.FirstChild
-                ' if toplevel doesn't have children, just use it.
+                ' if toplevel isn't an array, just use it.
             Else
                 topChild = topChild.FirstChild
             End If
 
-            ' isArray is True so GetValue takes the passed element's name as the type.
+            ' isArray is True so GetValue takes the passed element's name as the type, or array for data.
             valueArray.SetValue(GetValue(topChild, , True), i)
             i += 1
         Next
@@ -275,13 +283,13 @@ Public Class XMLRPCGenerator
             AddParam(STRING_TAG, CStr(param).ToString(), valueNode)
 
         ElseIf TypeOf param Is Double Then
-            AddParam(DOUBLE_TAG, CDbl(param).ToString(), valueNode)
+            AddParam(DOUBLE_TAG, CDbl(param).ToString(CultureInfo.InvariantCulture), valueNode)
 
         ElseIf TypeOf param Is Decimal Then
-            AddParam(DOUBLE_TAG, CDec(param).ToString(), valueNode)
+            AddParam(DOUBLE_TAG, CDec(param).ToString(CultureInfo.InvariantCulture), valueNode)
 
         ElseIf TypeOf param Is DateTime Then
-            AddParam(DATE_TAG, CDate(param).ToString(), valueNode)
+            AddParam(DATE_TAG, CDate(param).ToString(ISO_DATE_FORMAT, CultureInfo.InvariantCulture), valueNode)
 
         ElseIf TypeOf param Is Array Then
             ' Arrays recurse through ParseArray. Nothing and types not listed above, such as Long

@@ -24,15 +24,15 @@ Public Class XMLServerReference
         End Get
         Set(ByVal Value As String)
             _serverXMLFile = Value
+            If _serverXMLFile = "" Then
+                Throw New System.ArgumentNullException("_serverXMLFile", "Settings file may not be null")
+            End If
 
             ' The client is rebuilt every time the file name is set, so any client made earlier by
             ' ResetClient is replaced with one of the stored type.
             _client = GetNewClient(_clientType)
             _xmlRpcGen = New XMLRPCGenerator()
 
-            If _serverXMLFile = "" Then
-                Throw New System.ArgumentNullException("_serverXMLFile", "Settings file may not be null")
-            End If
             _client.XMLSettingsFile = _serverXMLFile
         End Set
     End Property

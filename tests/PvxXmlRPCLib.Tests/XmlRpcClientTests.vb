@@ -114,6 +114,49 @@ Public Class XmlRpcClientTests
         CallsWriteResultsBack("LOCAL")
     End Sub
 
+    Private Shared Sub UnderCommaCulture(ByVal test As Action)
+        Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            test()
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ' Numbers and dates go out in XML-RPC's own forms whatever the machine's culture.
+    <Fact>
+    Public Sub ParametersAreWrittenInXmlRpcForms()
+        UnderCommaCulture(Sub()
+                              Dim generator As New XMLRPCGenerator
+                              generator.MethodName = "echo"
+                              generator.SetParameters(New Object() {2.5R, 1.25D, New DateTime(2024, 1, 2, 3, 4, 5)})
+                              Dim xml As String = generator.GetXML()
+                              Assert.Contains("<double>2.5</double>", xml)
+                              Assert.Contains("<double>1.25</double>", xml)
+                              Assert.Contains("<dateTime.iso8601>20240102T03:04:05</dateTime.iso8601>", xml)
+                          End Sub)
+    End Sub
+
+    ' A double, a compact ISO 8601 date, and an array holding an empty string and a nested array.
+    <Fact>
+    Public Sub ResponsesInXmlRpcFormsAreRead()
+        UnderCommaCulture(Sub()
+                              Dim results(2) As Object
+                              Dim response As String = "<methodResponse><params>" & _
+                                  "<param><value><double>2.5</double></value></param>" & _
+                                  "<param><value><dateTime.iso8601>20240102T03:04:05</dateTime.iso8601></value></param>" & _
+                                  "<param><value><array><data><value><string></string></value><value><array><data>" & _
+                                  "<value><string>abc</string></value><value><int>1</int></value>" & _
+                                  "</data></array></value></data></array></value></param></params></methodResponse>"
+                              Dim generator As New XMLRPCGenerator
+                              generator.GetResults(response, results)
+                              Assert.Equal(Of Object)(2.5R, results(0))
+                              Assert.Equal(Of Object)(New DateTime(2024, 1, 2, 3, 4, 5), results(1))
+                              Assert.Equal(New Object() {"", New Object() {"abc", 1}}, CType(results(2), Object()))
+                          End Sub)
+    End Sub
+
     <Fact>
     Public Sub FaultBecomesPvxExceptionWithItsText()
         WriteSettings("127.0.0.1")
