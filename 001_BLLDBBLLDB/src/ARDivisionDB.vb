@@ -20,6 +20,7 @@ Public Class ARDivisionDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", general.SEP_EMPTY, general.SEP_HYPHEN)
         End Set
     End Property
 
@@ -27,8 +28,7 @@ Public Class ARDivisionDB
 
 #Region "Constructs"
     ''' <summary>
-    ''' SEP is chosen once here from the company passed in; changing Company later does not change
-    ''' SEP.
+    ''' SEP is chosen here from the company passed in, and again whenever Company is set.
     ''' </summary>
     Public Sub New(ByRef myCon As SqlCeConnection, ByVal COMPANY As String)
         _con = myCon

@@ -20,6 +20,7 @@ Public Class CIITEMDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", general.SEP_EMPTY, general.SEP_HYPHEN)
         End Set
     End Property
 
@@ -27,8 +28,7 @@ Public Class CIITEMDB
 
 #Region "Constructs"
     ''' <summary>
-    ''' SEP is chosen once here from the company passed in; setting Company later changes the prefix
-    ''' but not SEP.
+    ''' SEP is chosen here from the company passed in, and again whenever Company is set.
     ''' </summary>
     Public Sub New(ByRef myCon As SqlCeConnection, ByVal COMPANY As String)
         _con = myCon
@@ -142,8 +142,8 @@ Public Class CIITEMDB
 
         End Try
 
-        ' This is outside the Try, so a code with no row fails here with an index error rather
-        ' than the message above.
+        ' A code with no row gives Nothing, which callers take as an invalid item.
+        If aRows.Tables(0).Rows.Count = 0 Then Return Nothing
         Return aRows.Tables(0).Rows(0)
 
 

@@ -44,13 +44,14 @@ Public Class ContactDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
     Private _COMPANY As String
     Private Const TBL_CONTACT As String = "AR_CustomerContact_HTMS"
     ''' <summary>
-    ''' SEP is set only here, from the company name given at construction. Setting Company later
-    ''' changes the table prefix but keeps this separator.
+    ''' SEP is set here from the company name given at construction, and again whenever Company is
+    ''' set.
     ''' </summary>
     Public Sub New(ByRef myCon As SqlCeConnection, ByVal companyName As String)
         _con = myCon
@@ -68,7 +69,7 @@ Public Class ContactDB
         Try
             With contact
                 ' The row state picks the statement. Added inserts and Modified updates. Any other
-                ' state leaves sql as an empty string.
+                ' state leaves sql as an empty string, and Save returns False without running it.
                 If contact.RowState = DataRowState.Added Then
                     ' The insert takes ARDivisionNo and CustomerNo from the customer row, not from
                     ' the contact, so the contact is filed under that customer.
@@ -98,7 +99,7 @@ Public Class ContactDB
 
                 End If
             End With
-            rtn = SqlHelper.ExecuteNonQuery(_con, CommandType.Text, sql)
+            If sql <> "" Then rtn = SqlHelper.ExecuteNonQuery(_con, CommandType.Text, sql)
             If rtn Then
                 ' The contact row becomes Unchanged here. A second Save of the same row matches
                 ' neither the Added nor the Modified branch.
@@ -279,9 +280,11 @@ Public Class ContactDB
         Dim cm As New SqlCeCommand(sql, _con)
         Dim dr As SqlCeDataReader = cm.ExecuteReader
         dr.Read()
+        Dim count As Integer = dr(0)
+        dr.Close()
         ' True only when exactly one row matches. No match, or duplicate rows for the key, give
         ' False.
-        If dr(0) = 1 Then Return True Else Return False
+        If count = 1 Then Return True Else Return False
 
     End Function
 

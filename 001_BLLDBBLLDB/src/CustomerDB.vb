@@ -17,12 +17,12 @@ Public Class CustomerDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 
     ''' <summary>
-    ''' Fixed in the constructor. Assigning Company later changes the table prefix but not this
-    ''' separator.
+    ''' Set in the constructor, and again whenever Company is assigned.
     ''' </summary>
     Private SEP As String = ""
 
@@ -296,8 +296,10 @@ Public Class CustomerDB
         Dim cmd As New SqlCeCommand(sqlString, _con)
         Dim dr As SqlCeDataReader = cmd.ExecuteReader
         dr.Read()
+        Dim count As Integer = dr.Item(0)
+        dr.Close()
         ' True only for a count of exactly 1. A count of 0, or of 2 or more, gives False.
-        If dr.Item(0) = 1 Then
+        If count = 1 Then
             Return True
         Else
             Return False
@@ -322,6 +324,7 @@ Public Class CustomerDB
             dr.Close()
         Catch ex As Exception
         Finally
+            If dr IsNot Nothing Then dr.Close()
             dr = Nothing
             cmd = Nothing
         End Try
@@ -626,6 +629,7 @@ Public Class CustomerDB
         Catch ex As Exception
             Throw New Exception("Price level not available")
         Finally
+            If dr IsNot Nothing Then dr.Close()
             dr = Nothing
             cmd = Nothing
         End Try

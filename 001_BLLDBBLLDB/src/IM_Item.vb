@@ -99,6 +99,7 @@ Public Class IMItemDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 

@@ -20,8 +20,8 @@ Public Class ItemPriceDB
 
 #Region "Constructors and initializers."
     ''' <summary>
-    ''' The separator is fixed here from the company passed in. The Company setter later changes
-    ''' only the prefix used in table names.
+    ''' The separator is chosen here from the company passed in, and again whenever Company is
+    ''' set.
     ''' </summary>
     Public Sub New(ByRef myCon As SqlCeConnection, ByVal COMPANY As String)
         _con = myCon
@@ -42,6 +42,7 @@ Public Class ItemPriceDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 #End Region

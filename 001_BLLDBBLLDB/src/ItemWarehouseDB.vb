@@ -14,8 +14,7 @@ Public Class ItemWareHouseDB
     Private SEP As String = ""
 
     ''' <summary>
-    ''' As in ItemPriceDB, the separator is fixed here. The Company setter changes only the
-    ''' prefix.
+    ''' As in ItemPriceDB, the separator is chosen here and again whenever Company is set.
     ''' </summary>
     Public Sub New(ByRef myCon As SqlCeConnection, ByVal COMPANY As String)
         _con = myCon
@@ -33,6 +32,7 @@ Public Class ItemWareHouseDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 #End Region

@@ -16,6 +16,7 @@ Public Class MemoDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 
@@ -285,8 +286,10 @@ Public Class MemoDB
         Dim _dataReader = _cmd.ExecuteReader()
 
         _dataReader.Read()
+        Dim count As Integer = _dataReader(0)
+        _dataReader.Close()
 
-        If _dataReader(0) = 1 Then  'if count(*) = 1 then record has already been set up
+        If count = 1 Then  'if count(*) = 1 then record has already been set up
             Return True
         Else
             Return False
@@ -334,8 +337,8 @@ Public Class MemoDB
 
     ' <method>Locate next available sequence for table, used in adding a new memo </method>
     Public Function NextSequence(ByVal Division As String, ByVal CustomerNo As String, ByVal MemoCode As String) As String
+        Dim _dataReader As SqlServerCe.SqlCeDataReader = Nothing
         Try
-            Dim _dataReader As SqlServerCe.SqlCeDataReader = Nothing
             Dim nextSeq As String = ""
             Dim _sql As String = "SELECT max(SeqNo)  FROM  " & Company & SEP & "AR_CustomerMemo_HTMS where ARDivisionNo = '" & GenericFunctions.ConvertSingleQuote(Division) & _
                 "' and CustomerNo='" & GenericFunctions.ConvertSingleQuote(CustomerNo) & "' and MemoCode='" & GenericFunctions.ConvertSingleQuote(MemoCode) & "'"
@@ -350,6 +353,7 @@ Public Class MemoDB
             _dataReader = Nothing
             Return nextSeq
         Catch ex As InvalidCastException
+            _dataReader.Close()
             Return "000000"
         Catch ex As Exception
             Throw New Exception("No next sequence number available.")

@@ -26,6 +26,7 @@ Public Class OrderHistoryDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 
@@ -42,7 +43,7 @@ Public Class OrderHistoryDB
                 .Connection = _con
                 .CommandTimeout = 60
                 .CommandType = CommandType.Text
-                .CommandText = "Select * from " & _COMPANY & SEP & "SO_SalesOrderHistoryHeader_HTMS where SalesOrderNo>'" & GenericFunctions.ConvertSingleQuote(OrderNum) & "'"
+                .CommandText = "Select * from " & _COMPANY & SEP & "SO_SalesOrderHistoryHeader_HTMS where SalesOrderNo>'" & GenericFunctions.ConvertSingleQuote(OrderNum) & "' ORDER BY SalesOrderNo"
             End With
             _da.SelectCommand = _cmd
 

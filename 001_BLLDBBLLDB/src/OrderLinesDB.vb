@@ -18,12 +18,13 @@ Public Class OrderLinesDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
+            SEP = If(Value = "", general.SEP_EMPTY, general.SEP_HYPHEN)
         End Set
     End Property
 
     ''' <summary>
-    ''' SEP is set only here, from the company passed in. Every table name is built from the
-    ''' company, then SEP, then the base name.
+    ''' SEP is set here from the company passed in, and again whenever Company is set. Every table
+    ''' name is built from the company, then SEP, then the base name.
     ''' </summary>
     Sub New(ByRef myCon As SqlServerCe.SqlCeConnection, ByVal COMPANY As String)
         _con = myCon
@@ -620,17 +621,18 @@ Public Class OrderLinesDB
                         ' The key value joins SalesOrderNo and LineSeqNo to match the temp
                         ' table's primary key, so each order and line can be inserted only
                         ' once per table. Quotes are doubled in every text value. Numbers are
-                        ' written in as literals.
+                        ' written in as literals by Str, which always takes '.' as the decimal
+                        ' point.
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & "(AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, ItemCodeDesc, WarehouseCode,UnitOfMeasure,Discount,PriceLevel, QuantityOrdered, UnitPrice, ExtensionAmt, UMConvFactor , LineDiscountPercent, Modified)" & _
                             " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & _
-                            LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.WarehouseCode) & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.UnitOfMeasure) & "', '" & Replace(.Discount, "'", "''") & "', '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.PriceLevel) & "', " & .QuantityOrdered & "," & .UnitPrice & "," & .ExtensionAmt & "," & .UMConvFactor & "," & .LineDiscountPercent & "," & IIf(.Modified, 1, 0) & " )"
+                            LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.WarehouseCode) & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.UnitOfMeasure) & "', '" & Replace(.Discount, "'", "''") & "', '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.PriceLevel) & "', " & Str(.QuantityOrdered) & "," & Str(.UnitPrice) & "," & Str(.ExtensionAmt) & "," & Str(.UMConvFactor) & "," & Str(.LineDiscountPercent) & "," & IIf(.Modified, 1, 0) & " )"
 
                     Case "5"
 
 
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " (AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, ItemCodeDesc, QuantityOrdered, UnitPrice, Discount, ExtensionAmt, Modified)" & _
                             " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & _
-                            LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', " & .QuantityOrdered & "," & .UnitPrice & ", '" & Replace(.Discount, "'", "''") & "', " & .ExtensionAmt & ", " & IIf(.Modified, 1, 0) & " )"
+                            LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', " & Str(.QuantityOrdered) & "," & Str(.UnitPrice) & ", '" & Replace(.Discount, "'", "''") & "', " & Str(.ExtensionAmt) & ", " & IIf(.Modified, 1, 0) & " )"
                     Case "4"
 
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " (AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, CommentText, Modified)" & _
@@ -640,7 +642,7 @@ Public Class OrderLinesDB
 
 
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " (AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, ItemCodeDesc, Discount, ExtensionAmt, Modified)" & _
-                            " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', '" & Replace(.Discount, "'", "''") & "', " & .ExtensionAmt & ", " & IIf(.Modified, 1, 0) & " )"
+                            " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', '" & Replace(.Discount, "'", "''") & "', " & Str(.ExtensionAmt) & ", " & IIf(.Modified, 1, 0) & " )"
 
                     ' An unknown ItemType builds no statement, and the returned string is "".
                     Case Else
@@ -679,11 +681,11 @@ Public Class OrderLinesDB
                                     " UnitOfMeasure = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.UnitOfMeasure) & "'," & _
                            " Discount= '" & Replace(.Discount, "'", "''") & "', " & _
                            " PriceLevel = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.PriceLevel) & "'," & _
-                           " QuantityOrdered= " & .QuantityOrdered & ", " & _
-                           " UnitPrice= " & .UnitPrice & ", " & _
-                           " ExtensionAmt= " & .ExtensionAmt & ", " & _
-                           " UMConvFactor= " & .UMConvFactor & ", " & _
-                           " LineDiscountPercent=" & .LineDiscountPercent & ", " & _
+                           " QuantityOrdered= " & Str(.QuantityOrdered) & ", " & _
+                           " UnitPrice= " & Str(.UnitPrice) & ", " & _
+                           " ExtensionAmt= " & Str(.ExtensionAmt) & ", " & _
+                           " UMConvFactor= " & Str(.UMConvFactor) & ", " & _
+                           " LineDiscountPercent=" & Str(.LineDiscountPercent) & ", " & _
                            " Modified =1" & _
                            " where SalesOrderNo= '" & Replace(.SalesOrderNo, "'", "''") & "' and LineSeqNo= '" & Replace(.LineSeqNo, "'", "''") & "'"
 
@@ -692,10 +694,10 @@ Public Class OrderLinesDB
                         sSQL = sSQL & " Update " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " set ItemCode = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "'," & _
                                     " ItemType = '" & .ItemType & "'," & _
                                     " ItemCodeDesc = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "'," & _
-                           " QuantityOrdered= " & .QuantityOrdered & ", " & _
-                           " UnitPrice= " & .UnitPrice & ", " & _
+                           " QuantityOrdered= " & Str(.QuantityOrdered) & ", " & _
+                           " UnitPrice= " & Str(.UnitPrice) & ", " & _
                            " Discount= '" & Replace(.Discount, "'", "''") & "'," & _
-                           " ExtensionAmt= " & .ExtensionAmt & ", " & _
+                           " ExtensionAmt= " & Str(.ExtensionAmt) & ", " & _
                            " Modified =1" & _
                            " where SalesOrderNo= '" & Replace(.SalesOrderNo, "'", "''") & "' and LineSeqNo= '" & Replace(.LineSeqNo, "'", "''") & "'"
 
@@ -714,9 +716,9 @@ Public Class OrderLinesDB
                         sSQL = sSQL & " Update " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " set ItemCode = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "'," & _
                                     " ItemType = '" & .ItemType & "'," & _
                                    " ItemCodeDesc = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "'," & _
-                           " QuantityOrdered=" & .QuantityOrdered & ", " & _
+                           " QuantityOrdered=" & Str(.QuantityOrdered) & ", " & _
                            " Discount ='" & Replace(.Discount, "'", "''") & "'," & _
-                           " ExtensionAmt =" & .ExtensionAmt & ", " & _
+                           " ExtensionAmt =" & Str(.ExtensionAmt) & ", " & _
                            " Modified =1" & _
                            " where SalesOrderNo= '" & Replace(.SalesOrderNo, "'", "''") & "' and LineSeqNo= '" & Replace(.LineSeqNo, "'", "''") & "'"
 

@@ -19,8 +19,7 @@ Public Class OrderListDB
     Private SEP As String = ""
 
     ''' <summary>
-    ''' SEP is worked out only in the constructor, so changing Company here does not change the
-    ''' separator.
+    ''' Changing Company here works SEP out again, as the constructor does.
     ''' </summary>
     Public Property Company() As String
         Get
@@ -28,6 +27,7 @@ Public Class OrderListDB
         End Get
         Set(ByVal myValue As String)
             _COMPANY = myValue
+            SEP = If(myValue = "", SEP_EMPTY, SEP_HYPHEN)
         End Set
     End Property
 
@@ -108,9 +108,11 @@ Public Class OrderListDB
 
         dRow = cmd.ExecuteReader
         dRow.Read()
+        Dim count As Integer = dRow(0)
+        dRow.Close()
 
         ' Only a count of exactly 1 is reported as an existing order.
-        If dRow(0) = 1 Then
+        If count = 1 Then
             Return True
         Else
             Return False
@@ -133,7 +135,7 @@ Public Class OrderListDB
                   & "OrderType nvarchar(1) DEFAULT 'S' NOT NULL , " _
                   & "ARDivisionNo nvarchar(2) NOT NULL ," _
                   & "CustomerNo nvarchar(7)  NOT NULL , " _
-                  & "ConfirmTo nvarchar(10)  default '' NOT NULL , " _
+                  & "ConfirmTo nvarchar(30)  default '' NOT NULL , " _
                   & "ShipToCode nvarchar(4) DEFAULT '' NOT NULL , " _
                   & "ShipVia nvarchar(15) DEFAULT '' NOT NULL , " _
                   & "ShipExpireDate nvarchar(8) NOT NULL ," _
@@ -214,6 +216,7 @@ Public Class OrderListDB
             dRow.Read()
             ' A NULL count is read as 0.
             dcount = IIf(dRow(0).Equals(DBNull.Value), 0, dRow(0))
+            dRow.Close()
 
         Catch ex As Exception
             Throw New Exception("Error in getting the count of the order list")
@@ -311,7 +314,7 @@ Public Class OrderListDB
                 .CommandText = "Select  *  from " & Company & SEP & "SO_SalesOrderHeader_HTMS" & _
                                "  where  SalesOrderNo > '" & _
                                 ConvertSingleQuote(OrderNum) & "' " & _
-                                " ORDER BY ARDivisionNo, CustomerNo"
+                                " ORDER BY SalesOrderNo"
             End With
 
             adapter.SelectCommand = cmd
@@ -492,11 +495,11 @@ Public Class OrderListDB
                 ConvertSingleQuote(HeaderRec.ShipToCode) & "', '" & _
                 ConvertSingleQuote(HeaderRec.ShipVia) & "', '" & _
                 ConvertSingleQuote(HeaderRec.ShipExpireDate) & "', " & _
-                HeaderRec.Total & ", " & _
-                HeaderRec.DiscountRate & ", " & _
-                HeaderRec.DiscountAmt & ", " & _
-                HeaderRec.TotalAmtSubjectToDiscount & "," & _
-                HeaderRec.TotalAmtAfterDisc & ", '" & _
+                Str(HeaderRec.Total) & ", " & _
+                Str(HeaderRec.DiscountRate) & ", " & _
+                Str(HeaderRec.DiscountAmt) & ", " & _
+                Str(HeaderRec.TotalAmtSubjectToDiscount) & "," & _
+                Str(HeaderRec.TotalAmtAfterDisc) & ", '" & _
                 "Y" & "' , '" & _
                 ConvertSingleQuote(HeaderRec.PONumber) & "', " & _
                 1 & ")"
@@ -531,11 +534,11 @@ Public Class OrderListDB
              " ShipToCode='" & ConvertSingleQuote(HeaderRec.ShipToCode) & "'," & _
              " ShipVia='" & ConvertSingleQuote(HeaderRec.ShipVia) & "', " & _
              " ShipExpireDate= '" & ConvertSingleQuote(HeaderRec.ShipExpireDate) & "'," & _
-             " Total=" & HeaderRec.Total & "," & _
-             " DiscountRate=" & HeaderRec.DiscountRate & "," & _
-             " DiscountAmt=" & HeaderRec.DiscountAmt & "," & _
-             " TotalAmtSubjectToDiscount=" & HeaderRec.TotalAmtSubjectToDiscount & "," & _
-             " TotalAmtAfterDisc=" & HeaderRec.TotalAmtAfterDisc & "," & _
+             " Total=" & Str(HeaderRec.Total) & "," & _
+             " DiscountRate=" & Str(HeaderRec.DiscountRate) & "," & _
+             " DiscountAmt=" & Str(HeaderRec.DiscountAmt) & "," & _
+             " TotalAmtSubjectToDiscount=" & Str(HeaderRec.TotalAmtSubjectToDiscount) & "," & _
+             " TotalAmtAfterDisc=" & Str(HeaderRec.TotalAmtAfterDisc) & "," & _
              " InEditState = '" & ConvertSingleQuote(HeaderRec.InEditState) & "'," & _
              " PONumber='" & ConvertSingleQuote(HeaderRec.PONumber) & "', " & _
              " Modified=1" & _

@@ -161,6 +161,7 @@ Public Module general
         Catch e As Exception
             Return False
         Finally
+            If rt IsNot Nothing Then rt.Close()
             rt = Nothing
             cmdCE = Nothing
         End Try

@@ -54,4 +54,12 @@ Public Class ItemTests
         Assert.ThrowsAny(Of Exception)(Function() db.CalculateItemPrice("NOSUCH", "01", "ABC", "", 1, 1, "20240115", "", found))
     End Sub
 
+    <Fact>
+    Public Sub ACompanySetLaterNamesTheTablesAsAtConstruction()
+        Dim db As New ItemPriceDB(dbConnection, "XYZ")
+        db.Company = ""
+        Dim found As general.eDiscountType
+        Assert.Equal(8D, db.CalculateItemPrice("WIDGET", "01", "ABC", "", 1, 5, "20240115", "", found))
+    End Sub
+
 End Class

@@ -119,6 +119,40 @@ Public Class OrderTests
     End Sub
 
     <Fact>
+    Public Sub FractionalAmountsAreSavedUnderACommaDecimalLocale()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim header As SO_SalesOrderHeader.SO_SalesOrderHeaderRow = StageOrder()
+            Dim freight As SO_SalesOrderDetail.SO_SalesOrderDetailRow = NewLine(header, "3")
+            Assert.True(lines.loadCharge("/FREIGHT", freight))
+            Assert.True(lines.SaveToTempTbl(freight))
+            orders.CalcTotal(header, 2)
+            Assert.True(orders.save(header))
+            Assert.Equal(12.5D, orders.GetHeader(header.SalesOrderNo).Total)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheTempHeaderTableTakesAConfirmToAsLongAsIsValidAllows()
+        Assert.True(orders.createTempSOHeaderTable())
+        Dim cmd As New SqlCeCommand("SELECT CHARACTER_MAXIMUM_LENGTH FROM INFORMATION_SCHEMA.COLUMNS " &
+                                    "WHERE TABLE_NAME = 'tmpSO_SalesOrderHeader_HTMS' AND COLUMN_NAME = 'ConfirmTo'", Con)
+        Assert.Equal(30, CInt(cmd.ExecuteScalar()))
+    End Sub
+
+    <Fact>
+    Public Sub APageOfOrdersStartsRightAfterTheGivenOrderNumber()
+        Exec("INSERT INTO SO_SalesOrderHeader_HTMS(AAAAAAA, SalesOrderNo, ARDivisionNo, CustomerNo) VALUES ('0000042', '0000042', '02', 'ACME')")
+        Assert.Equal("0000041", orders.GetPartialHeaders("0000040", 1)(0).SalesOrderNo)
+        Exec("CREATE TABLE SO_SalesOrderHistoryHeader_HTMS(AAAAAAA nvarchar(7) PRIMARY KEY, SalesOrderNo nvarchar(7))")
+        Exec("INSERT INTO SO_SalesOrderHistoryHeader_HTMS VALUES ('0000003', '0000003'), ('0000002', '0000002')")
+        Assert.Equal("0000002", New OrderHistoryDB(dbConnection, "").GetPartialOrders("0000001", 1)(0)("SalesOrderNo"))
+    End Sub
+
+    <Fact>
     Public Sub OrderNumbersStartAtZeroAndATempTableIsCreatedOnce()
         Exec("DELETE FROM SO_SalesOrderHeader_HTMS")
         Assert.Equal("0000000", orders.nextSalesOrderNo())
