@@ -304,9 +304,9 @@ namespace SY058CCC
                         else
                         {
                             //scoring for swipe  
-                            if (Last4Required == 1 || (Last4Required == 0 && ZipCodeRequired == 1))
+                            if (Last4Required == 1 || Last4Required == 0)
                             {
-                                if ((Last4Required == 1 && !string.IsNullOrEmpty(txtLast4Digits.Text)) || (Last4Required == 0 && ZipCodeRequired == 1))
+                                if ((Last4Required == 1 && !string.IsNullOrEmpty(txtLast4Digits.Text)) || Last4Required == 0)
                                 {
                                     // The track is split on '^'. The last 4 digits are the four
                                     // characters before the first '^', and the expiry is the first
@@ -826,9 +826,16 @@ namespace SY058CCC
                 if (worker.WorkerSupportsCancellation == true)
                     if (worker.CancellationPending == true)
                     {
+                        // A result the gateway already returned is kept, and the caller handles it
+                        // as without the cancel. The controls are changed on their own thread.
+                        if (arrRetVal.Length > 1)
+                        {
+                            this.Invoke(new MethodInvoker(delegate { System.Windows.Forms.MessageBox.Show("This transaction was processed", "", MessageBoxButtons.OK, MessageBoxIcon.Information); }));
+                            return;
+                        }
                         arrRetVal = new string[] { };// clear array
                         ErrorMessage = "";// clear error message
-                        clearPartialFields();
+                        this.Invoke(new MethodInvoker(clearPartialFields));
                         clearPvxData();
                         // Pushes i past the loop bound so this pass is the last. The check below
                         // then sees CancellationPending and returns.
@@ -836,15 +843,11 @@ namespace SY058CCC
                         worker.ReportProgress(50, "User Canceled");
                         e.Result = 60;
 
-                        if (arrRetVal.Length > 1)
-                        {
-                            System.Windows.Forms.MessageBox.Show("This transaction was processed", "", MessageBoxButtons.OK, MessageBoxIcon.Information);
-                        }
                         arrRetVal = new string[] { };// clear array
                         ErrorMessage = "";// clear error message
-                        clearPartialFields();
+                        this.Invoke(new MethodInvoker(clearPartialFields));
                         clearPvxData();
-                        disableAllFields();
+                        this.Invoke(new MethodInvoker(disableAllFields));
                     }
 
                 // A request is sent only when no result is held and no cancellation is pending.
@@ -1173,7 +1176,7 @@ namespace SY058CCC
                     else
                     {
                         int index = cboState.FindString(cboState.Text);
-                        cboState.SelectedValue = index; cboState.Text.ToUpper();
+                        cboState.SelectedValue = index; cboState.Text = cboState.Text.ToUpper();
                         errHandler.SetError(this.cboState, "");
 
                     }
@@ -1238,7 +1241,7 @@ namespace SY058CCC
         private void cboState_Leave(object sender, EventArgs e)
         {
             int index = cboState.FindString(cboState.Text);
-            cboState.SelectedValue = index; cboState.Text.ToUpper();
+            cboState.SelectedValue = index; cboState.Text = cboState.Text.ToUpper();
         }
 
         private void cboState_KeyPress(object sender, KeyPressEventArgs e)

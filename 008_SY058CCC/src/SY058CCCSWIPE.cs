@@ -474,8 +474,9 @@ namespace SY058CCC
                 if (worker.WorkerSupportsCancellation)
                     if (worker.CancellationPending)
                     {
-                        this.cleartext();
-                        this.disableControl();
+                        // The controls are changed on their own thread.
+                        this.Invoke(new MethodInvoker(this.cleartext));
+                        this.Invoke(new MethodInvoker(this.disableControl));
                         //To exit the loop
                         i = int.MaxValue / 2 + 1;
 
@@ -490,19 +491,19 @@ namespace SY058CCC
                         // returned, and the partial state is reset.
                         if (this.arrRetVal.Length > 1)
                         {
-                            MessageBox.Show("Its too late to cancel this transaction",
+                            this.Invoke(new MethodInvoker(delegate { MessageBox.Show("Its too late to cancel this transaction",
                                                     "",
                                                     MessageBoxButtons.OK,
-                                                    MessageBoxIcon.Information);
-                            this.cleartext();
-                            this.disableControl();
+                                                    MessageBoxIcon.Information); }));
+                            this.Invoke(new MethodInvoker(this.cleartext));
+                            this.Invoke(new MethodInvoker(this.disableControl));
                         }
 
                         if (this.arrRetVal.Length == 0)
                         {
                             this.arrRetVal = new string[] { };
                             this.ErrorMessage = "";
-                            this.clearPartialFields();
+                            this.Invoke(new MethodInvoker(this.clearPartialFields));
                             this.clearPvxData();
                         }
                         #endregion

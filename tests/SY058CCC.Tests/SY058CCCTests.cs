@@ -233,10 +233,14 @@ public class SY058CCCTests : IClassFixture<StandIn>
         Assert.False(card.Controls.Find("btnAuthorize", true)[0].Enabled);
     }
 
-    [Fact]
-    public void SwipedCardIsSentAsTrackDataUnderTheSwipedSale()
+    // Sent whether or not the host asks for the zip code.
+    [Theory]
+    [InlineData(1)]
+    [InlineData(0)]
+    public void SwipedCardIsSentAsTrackDataUnderTheSwipedSale(int zipRequired)
     {
         CardPaymentControl card = Host();
+        card.ZipCodeRequired = zipRequired;
         TypeAsReader(card, "txtCardNumber", SwipedCard);
         Assert.True(card.wasSwiped);
         Assert.False(card.Controls.Find("txtExpDate", true)[0].Enabled);
@@ -331,6 +335,76 @@ public class SY058CCCTests : IClassFixture<StandIn>
         EnterKeyedCard(card, "4111111111111111");
         Authorize(card);
         Assert.Contains("TRANSACTION_PROCESSING BANKCARD_SALE", standIn.TakeCalls());
+    }
+
+    // Authorizes through a gateway address that holds the request until the authorizing window's
+    // Cancel has been clicked, then passes it on to the stand-in, or drops it.
+    List<string> AuthorizeAndCancel(CardPaymentControl card, bool passOn)
+    {
+        var listener = new TcpListener(IPAddress.Loopback, 0);
+        listener.Start();
+        var held = new ManualResetEvent(false);
+        var cancelled = new ManualResetEvent(false);
+        new Thread(() =>
+        {
+            TcpClient client = listener.AcceptTcpClient();
+            held.Set();
+            cancelled.WaitOne();
+            if (!passOn)
+            {
+                client.Close();
+                return;
+            }
+            NetworkStream gateway = new TcpClient("127.0.0.1", new Uri(standIn.Url).Port).GetStream();
+            client.GetStream().CopyToAsync(gateway);
+            gateway.CopyTo(client.GetStream());
+        }) { IsBackground = true }.Start();
+        const string setting = "zaltevan_SPS_Library_net_sagepayments_www_TRANSACTION_PROCESSING";
+        SY058SPS.Properties.Settings.Default[setting] = "http://127.0.0.1:" + ((IPEndPoint)listener.LocalEndpoint).Port + "/TRANSACTION_PROCESSING";
+        var timer = new System.Windows.Forms.Timer { Interval = 50 };
+        timer.Tick += (s, e) =>
+        {
+            Form window = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Name == "AuthorizingWindow");
+            if (window == null || !held.WaitOne(0)) return;
+            timer.Stop();
+            ((Button)window.Controls.Find("btnCancel", true)[0]).PerformClick();
+            cancelled.Set();
+        };
+        timer.Start();
+        try
+        {
+            return Authorize(card);
+        }
+        finally
+        {
+            timer.Dispose();
+            listener.Stop();
+            SY058SPS.Properties.Settings.Default[setting] = standIn.Url + "TRANSACTION_PROCESSING";
+        }
+    }
+
+    // With Windows Forms' cross-thread check on: an answer that comes back after the cancel is
+    // kept and reported; without one the cancel resets the fields and locks them.
+    [Theory]
+    [InlineData(true, new[] { "This transaction was processed" }, "A")]
+    [InlineData(false, new string[0], "")]
+    public void CancelWhileTheGatewayHoldsTheRequest(bool answered, string[] messages, string approval)
+    {
+        CardPaymentControl card = Host();
+        EnterKeyedCard(card, "4111111111111111");
+        standIn.Approve(true);
+        Control.CheckForIllegalCrossThreadCalls = true;
+        try
+        {
+            Assert.Equal(messages, AuthorizeAndCancel(card, answered));
+        }
+        finally
+        {
+            Control.CheckForIllegalCrossThreadCalls = false;
+            standIn.Approve(false);
+        }
+        Assert.Equal(approval, card.PvxApprovalIndicator);
+        Assert.False(card.Controls.Find("btnAuthorize", true)[0].Enabled);
     }
 
     [Fact]
