@@ -369,6 +369,10 @@ Inherits System.Windows.Forms.Form
                 showCustomer()
             End If
         Catch ex As Exception
+            ' An order that cannot be resumed is reported, and the customer screen opens as when
+            ' there is none; the hidden host form alone would leave the program running unseen.
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
+            showCustomer()
         End Try
     End Sub
 

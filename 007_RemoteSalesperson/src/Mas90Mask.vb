@@ -13,8 +13,7 @@ Module MAS90Mask
     Public Sub SetMask(ByVal Before As Long, ByVal After As Long, Optional ByVal padWithZeroes As Boolean = False, Optional ByVal allowNegative As Boolean = False)
         gintBefore = Before
         gintAfter = After
-        ' padWithZeroes can only turn padding on. Once set, it stays on for every later mask.
-        If padWithZeroes = True Then gbolPadZeroes = True
+        gbolPadZeroes = padWithZeroes
         gbolAllowNegative = allowNegative
     End Sub
 
@@ -90,6 +89,9 @@ CheckAutoDecimal:
         If Len(DecimalPlace) > gintBefore Then gVerify_Change = False
 
         If gbolPadZeroes Then tempString = PadZeroes(tempString)
+        ' i counts the zeros padding put in front, which move the point as many places right.
+        i = Len(tempString) - Len(tbox.Text)
+        If WholeNum > 0 Then WholeNum = WholeNum + i
         ' Cycling through each character.
         ' Checking to make sure only numbers are entered.
 
@@ -97,21 +99,25 @@ CheckAutoDecimal:
         LngIteration = 1
 
         ' A non-digit makes CDec raise error 13, which Resume Next turns into Err.Number. The
-        ' character is removed unless it sits at the decimal point position.
+        ' character is removed unless it sits at the decimal point position, or is a minus sign
+        ' in front where negatives are allowed.
         While LngIteration <= Len(tempString) And gVerify_Change
             dblNumber = CDec(Mid(tempString, LngIteration, 1))
             curr_char = CStr(dblNumber)
 
-            If Err.Number = 13 And Not LngIteration = WholeNum Then
+            If Err.Number = 13 And Not LngIteration = WholeNum And Not (LngIteration = i + 1 And gbolAllowNegative And Mid(tempString, LngIteration, 1) = "-") Then
                 tempString = Mid(tempString, 1, LngIteration - 1) & Mid(tempString, LngIteration + 1)
                 If LngIteration <= WholeNum Then WholeNum = WholeNum - 1
                 gVerify_Change = False
                 Err.Clear()
             Else
-                If Err.Number = 13 And LngIteration = WholeNum Then Err.Clear()
+                If Err.Number = 13 Then Err.Clear()
                 LngIteration = LngIteration + 1
             End If
         End While
+        ' The padding is taken off again, so the text and positions below are the box's.
+        tempString = Mid(tempString, i + 1)
+        If WholeNum > 0 Then WholeNum = WholeNum - i
 
         intCursorLoc = tbox.SelectionStart()
         If gVerify_Change Then
@@ -123,10 +129,11 @@ CheckAutoDecimal:
                 tempString = DecimalPlace
             End If
         Else
-            ' On invalid input the character just typed is removed: the last one if the cursor is
-            ' at the end, otherwise the one before the cursor. The cursor then moves back one
-            ' place.
-            If Len(tempString) = tbox.SelectionStart Then
+            ' On invalid input the character just typed is removed, unless the loop above already
+            ' took it out: the last one if the cursor is at the end, otherwise the one before the
+            ' cursor. The cursor then moves back one place.
+            If Len(tempString) < Len(tbox.Text) Then
+            ElseIf Len(tempString) = tbox.SelectionStart Then
                 ' A character was entered at the end of the string.  Take off the last character
                 tempString = Mid(tempString, 1, Len(tempString) - 1)
             Else
@@ -150,8 +157,9 @@ MasoError:
     End Function
 
     ''' <summary>
-    ''' Pads the number on the left with zeros. For example, with gintBefore 5, "12.5" has its dot
-    ''' at position 3, so 5 - 3 = 2 and one zero is added, giving "012.5".
+    ''' Pads the number on the left with zeros to gintBefore digits before the point. For example,
+    ''' with gintBefore 5, "12.5" has its dot at position 3, so 5 + 2 - 3 = 4 and three zeros are
+    ''' added, giving "00012.5".
     ''' </summary>
     Private Function PadZeroes(ByVal strNumber As String) As String
         Dim i, intPeriodLocation As Long
@@ -163,9 +171,9 @@ MasoError:
         'pad front with 0's
         If intPeriodLocation = 0 Then
             'there is no decimal thusly strnumber is a whole number
-            intPeriodLocation = gintBefore
+            intPeriodLocation = gintBefore + 1 - Len(strNumber)
         Else
-            intPeriodLocation = gintBefore - intPeriodLocation
+            intPeriodLocation = gintBefore + 2 - intPeriodLocation
         End If
 
         'find the number of spaces between decimal and unpadded number

@@ -40,6 +40,7 @@ Public Class frmChangeCompany
             End If
 
         Catch ee As Exception
+            MsgBox(ee.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 

@@ -535,7 +535,9 @@ Public Class frmContactMaintenance
             Contact.CancelEdit()
             LoadContact(customer.ARDivisionNo, customer.CustomerNo, txtContactCode.Text)
         End If
-        ' Set after the reload, so it replaces the state 4 that LoadContact sets.
+        ' Set after the reload, so it replaces the state 4 that LoadContact sets. With no contact
+        ' to go back to, the screen stays in state 0.
+        If Contact Is Nothing Then Exit Sub
         _formState = 3
         formStateHandler(3)
 
@@ -591,8 +593,10 @@ Public Class frmContactMaintenance
     Private Sub btnLookup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLookup.Click
         Try
 
+            ' Cancel keeps the edit, so the lookup does not open.
             If _formState = 1 Then
                 If SaveChangeToContact() = MsgBoxResult.Cancel Then
+                    Exit Sub
                 End If
 
             End If
@@ -612,13 +616,14 @@ Public Class frmContactMaintenance
 
     End Sub
     ''' <summary>
-    ''' Yes runs Accept, No runs Cancel, and Cancel leaves the edit as it is.
+    ''' Yes runs Accept, No runs Cancel, and Cancel leaves the edit as it is. A Yes whose save fails
+    ''' leaves the edit as well, and answers Cancel.
     ''' </summary>
     Private Function SaveChangeToContact() As MsgBoxResult
         Dim rslt As MsgBoxResult = MsgBox("Save any changes to contact " & txtContactCode.Text & "?", MsgBoxStyle.YesNoCancel, "Information")
         If rslt = MsgBoxResult.Yes Then
             btnAccept_Click(btnAccept, Nothing)
-            SaveChangeToContact = MsgBoxResult.Yes
+            SaveChangeToContact = IIf(_formState = 2, MsgBoxResult.Yes, MsgBoxResult.Cancel)
         ElseIf rslt = MsgBoxResult.No Then
             btnCancel_Click(btnCancel, Nothing)
             SaveChangeToContact = MsgBoxResult.No

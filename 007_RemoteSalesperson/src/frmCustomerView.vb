@@ -391,7 +391,7 @@ Public Class frmCustomerView
                 txtEmail.Text = .EMailAddress
                 ' Example: 1234.5 is shown as "1,234.50".
                 txtCreditAvail.Text = Format(.CreditLimit, "##,##0.00")
-                If .CreditLimit < 0 Then
+                If .CreditLimit >= 0 Then
                     txtCreditAvail.ForeColor = Color.Black
                 Else
                     txtCreditAvail.ForeColor = Color.Red
@@ -452,7 +452,7 @@ Public Class frmCustomerView
                 txtFax.Text = .FaxNo
                 txtEmail.Text = .EMailAddress
                 txtCreditAvail.Text = .CreditLimit
-                If .CreditLimit < 0 Then
+                If .CreditLimit >= 0 Then
                     txtCreditAvail.ForeColor = Color.Black
                 Else
                     txtCreditAvail.ForeColor = Color.Red
@@ -649,11 +649,12 @@ Public Class frmCustomerView
 
     Private Function SaveChangeToCustomer() As MsgBoxResult
         Dim tempResult As MsgBoxResult = MsgBox("Save any changes to customer " & Customer.ARDivisionNo & SEP & Customer.CustomerNo & "?", MsgBoxStyle.YesNoCancel, "Information")
-        ' Yes saves through btnAccept_Click and No reverts through btnCancel_Click. Cancel leaves
-        ' the form in its current state, and browse callers then stay on the current record.
+        ' Yes saves through btnAccept_Click and No reverts through btnCancel_Click. Cancel, or a
+        ' Yes whose save fails, leaves the form in its current state and answers Cancel, and
+        ' browse callers then stay on the current record.
         If tempResult = MsgBoxResult.Yes Then
             btnAccept_Click(btnAccept, Nothing)
-            SaveChangeToCustomer = MsgBoxResult.Yes
+            SaveChangeToCustomer = IIf(_formState = 2, MsgBoxResult.Yes, MsgBoxResult.Cancel)
         ElseIf tempResult = MsgBoxResult.No Then
             btnCancel_Click(btnCancel, Nothing)
             SaveChangeToCustomer = MsgBoxResult.No
@@ -806,9 +807,10 @@ Public Class frmCustomerView
 
     Private Sub btnLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLookup.Click
         Try
-            ' The lookup opens whatever the answer to the save prompt, including Cancel.
+            ' Cancel keeps the edit, so the lookup does not open.
             If _formState = 1 Then
                 If SaveChangeToCustomer() = MsgBoxResult.Cancel Then
+                    Exit Sub
                 End If
             End If
 
@@ -918,6 +920,8 @@ Public Class frmCustomerView
             ' first loaded.
             LoadCustomer(Customer, False)
         End If
+        ' With no customer to go back to, the screen stays in state 0.
+        If Customer Is Nothing Then Exit Sub
         _formState = 3
         formStateHandler(_formState)
     End Sub

@@ -33,9 +33,10 @@ Public Class frmInventory
             _Item = _ItemDB.FirstItem
             LoadItem(_Item)
             LoadWarehouseInfo(_Item.ItemCode)
-            _browseBtnHit = False
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, "Information")
+        Finally
+            _browseBtnHit = False
         End Try
     End Sub
 

@@ -126,14 +126,14 @@ Public Class frmMemo
 
                     ' Existing memo: open it. Not found: only MemoRight "2" may create it;
                     ' otherwise the form is cleared.
-                    If _MemoDB.ExistingMemo(_Customer.ARDivisionNo, _Customer.CustomerNo, txtMemoCode.Text) Then
-                        LoadMemo(_Customer.ARDivisionNo, _Customer.CustomerNo, txtMemoCode.Text)
+                    If _MemoDB.ExistingMemo(_Customer.ARDivisionNo, _Customer.CustomerNo, tmpString) Then
+                        LoadMemo(_Customer.ARDivisionNo, _Customer.CustomerNo, tmpString)
                     ElseIf UserRightsDB.MemoRight = "2" Then
                         Dim msgResult As MsgBoxResult
                         msgResult = MsgBox("The memo " & txtMemoCode.Text & " was not found. Would you like to add this new memo?", MsgBoxStyle.OkCancel, "Information")
 
                         If msgResult = MsgBoxResult.Ok Then
-                            addNewMemo(txtMemoCode.Text)
+                            addNewMemo(tmpString)
                         Else
                             CleanMemo()
                         End If

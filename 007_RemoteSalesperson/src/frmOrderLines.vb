@@ -576,7 +576,7 @@ Public Class frmOrderLines
                 txtUM.Text = .UnitOfMeasure
                 chkDisc.Checked = IIf(.Discount = "Y", True, False)
                 ' A DBNull discount is shown as 0, so the CDec below does not fail.
-                txtDisc.Text = IIf(IsDBNull(.LineDiscountPercent), 0, .LineDiscountPercent)
+                txtDisc.Text = If(.IsNull("LineDiscountPercent"), 0, .LineDiscountPercent)
                 txtQty.Text = .QuantityOrdered
                 txtPrice.Text = .UnitPrice
                 ' Baseline for price override detection, taken from the stored price before
@@ -1068,7 +1068,7 @@ Public Class frmOrderLines
 
     Private Sub txtDesc1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDesc1.TextChanged
         Try
-            If Not _Loading = True Or Not _LoadingFrmItem = True Then
+            If Not _Loading = True And Not _LoadingFrmItem = True Then
                 With _SOline
                     Select Case .ItemType
                         Case "1"
@@ -1134,11 +1134,20 @@ Public Class frmOrderLines
                 End If
             Case "3"
                 If _OrderLinesDB.loadCharge(_ItemNumber, _SOline) = True Then
-                    loadMiscCharge()
+                    ' As in Load, "/M" and "/C" tell apart the two types of each code.
+                    If _SOline.ItemCode = "/M" Then
+                        loadMiscCharge()
+                    Else
+                        loadMiscChargeCode()
+                    End If
                 End If
             Case "4"
                 If _OrderLinesDB.loadComment(_ItemNumber, _SOline) = True Then
-                    loadCOMMENT()
+                    If _SOline.ItemCode = "/C" Then
+                        loadCOMMENT()
+                    Else
+                        loadMiscComment()
+                    End If
                 End If
             Case "5"
                 If _OrderLinesDB.loadMiscItem(_ItemNumber, _SOline) = True Then
@@ -1303,7 +1312,7 @@ Public Class frmOrderLines
 
     Private Sub txtPrice_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.TextChanged
         Try
-            If Not _Loading = True Or Not _LoadingFrmItem = True Then
+            If Not _Loading = True And Not _LoadingFrmItem = True Then
                 ' Same leading "." handling as the extension field. The mask allows 8 digits with
                 ' PriceDecimal decimals.
                 If Trim(txtPrice.Text).Chars(0) = "." Then
@@ -1334,7 +1343,7 @@ Public Class frmOrderLines
     End Sub
 
     Private Sub txtPriceLevel_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPriceLevel.TextChanged
-        If Not _Loading = True Or Not _LoadingFrmItem = True Then
+        If Not _Loading = True And Not _LoadingFrmItem = True Then
             _SOline.PriceLevel = Trim(txtPriceLevel.Text)
         End If
     End Sub
@@ -1350,7 +1359,7 @@ Public Class frmOrderLines
     End Sub
     Private Sub txtQty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtQty.TextChanged
         Try
-            If Not _Loading = True Or Not _LoadingFrmItem = True Then
+            If Not _Loading = True And Not _LoadingFrmItem = True Then
                 If Trim(txtQty.Text).Chars(0) = "." Then
                     _SOline.QuantityOrdered = CDec("0" & Trim(txtQty.Text))
                 Else
@@ -1403,7 +1412,7 @@ Public Class frmOrderLines
         Dim bolFocus As Boolean = False
 
         bolFocus = txtItemNo.Focused Or txtDesc1.Focused Or txtDisc.Focused Or txtPriceLevel.Focused Or _
-                   txtDisc.Focused Or txtQty.Focused Or txtPrice.Focused _
+                   txtComment.Focused Or txtQty.Focused Or txtPrice.Focused _
                    Or txtExtension.Focused
 
         iplSIP.Enabled = bolFocus
@@ -1411,7 +1420,7 @@ Public Class frmOrderLines
 
     Private Sub txtDisc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDisc.TextChanged
         Try
-            If Not _Loading = True Or Not _LoadingFrmItem = True Then
+            If Not _Loading = True And Not _LoadingFrmItem = True Then
                 If Trim(txtDisc.Text).Chars(0) = "." Then
                     _SOline.LineDiscountPercent = CDec("0" & Trim(txtDisc.Text))
                 Else

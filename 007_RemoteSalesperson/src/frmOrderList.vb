@@ -181,11 +181,10 @@ Public Class frmOrderList
             existingOrders = OrderDB.GetSOHeaders(False)
             FormatGrid()
             txtTotal.Text = CalcTotalOrderAmt(existingOrders)
-            _loading = False
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error")
         Finally
-
+            _loading = False
         End Try
 
     End Sub
@@ -194,6 +193,8 @@ Public Class frmOrderList
 
         Try
             dgOrderList.Refresh()
+            ' A click into an empty list opens nothing.
+            If dgOrderList.CurrentRowIndex < 0 Or dgOrderList.CurrentRowIndex >= existingOrders.Rows.Count Then Exit Sub
             'datagrid reference to selected item
             Dim row As SO_SalesOrderHeader.SO_SalesOrderHeaderRow = existingOrders.Rows(dgOrderList.CurrentRowIndex)
 
@@ -204,6 +205,7 @@ Public Class frmOrderList
             OrderDB.SaveToTempTable(row)
             GUI.showOrderEntry(row)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
@@ -257,9 +259,14 @@ Public Class frmOrderList
             Dim sb As New SolidBrush(Color.Black)
             Dim sb2 As New SolidBrush(Color.White)
 
-            ' The Date and Total cells are drawn over with formatted text. Columns 2 and 3 must
-            ' stay Date and Total in the table style order.
-            For r As Integer = 0 To dgOrderList.VisibleRowCount - 1
+            ' The Date and Total cells of the visible rows are drawn over with formatted text; the
+            ' first visible row is the vertical scroll bar's value. Columns 2 and 3 must stay Date
+            ' and Total in the table style order.
+            Dim first As Integer = 0
+            For Each ctl As Control In dgOrderList.Controls
+                If TypeOf ctl Is VScrollBar Then first = CType(ctl, VScrollBar).Value
+            Next
+            For r As Integer = first To first + dgOrderList.VisibleRowCount - 1
                 Dim val As String = translateFromMASDate(dgOrderList.Item(r, 2).ToString, DateFormat.LONG_DATE)
                 e.Graphics.FillRectangle(sb2, dgOrderList.GetCellBounds(r, 2))
                 e.Graphics.DrawString(val, gridFont, sb, dgOrderList.GetCellBounds(r, 2))

@@ -234,7 +234,7 @@ Public Class frmPrice
             ShowHideControls()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 

@@ -29,6 +29,14 @@ Public Class OrderEntryTests
         Return gui
     End Function
 
+    ''' <summary>Opens the stored order 0000041 from the order list.</summary>
+    Private Shared Sub ReopenOrder(ByVal gui As GUIProcessor)
+        gui.showOrderList()
+        Dim list As DataGrid = Find(Of DataGrid)(gui.OrderList, "dgOrderList")
+        list.CurrentRowIndex = 0
+        Raise(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+    End Sub
+
     ''' <summary>
     ''' Presses New on order entry; once the modal order lines screen is up, fills it and presses
     ''' its Accept.
@@ -191,6 +199,26 @@ Public Class OrderEntryTests
         Assert.Equal("02-ZEN", Find(Of TextBox)(gui.OrderEntry, "txtCustomerNo").Text)
         ' The totals come from the staged line, not from the stored 99.
         Assert.Equal("15.00", Find(Of TextBox)(gui.OrderEntry, "txtNetTotal").Text)
+    End Sub
+
+    ' A charge code or a comment code typed into a new line keeps the type chosen for it.
+    <Theory>
+    <InlineData("Misc Change Code", "/FREIGHT", "txtDesc1", "Freight")>
+    <InlineData("Misc COmment Code", "/THANKS", "txtComment", "Thank you for your order")>
+    Public Sub ACodeTypedIntoANewLineKeepsItsType(ByVal type As String, ByVal code As String, ByVal field As String, ByVal filled As String)
+        Exec("UPDATE SPBUserMaintenance_HTMS SET AllowMiscChargesYN = 'Y'")
+        Dim gui As GUIProcessor = StartProgram()
+        ReopenOrder(gui)
+        Dim shown As String() = Nothing
+        WhileShown(Function() gui.Orderlines,
+                   Sub(lines)
+                       Find(Of ComboBox)(lines, "cboType").SelectedItem = type
+                       Enter(Find(Of TextBox)(lines, "txtItemNo"), code)
+                       shown = {Find(Of ComboBox)(lines, "cboType").Text, Find(Of TextBox)(lines, field).Text}
+                       lines.Close()
+                   End Sub,
+                   Sub() Find(Of Button)(gui.OrderEntry, "btnNewLine").PerformClick())
+        Assert.Equal({type, filled}, shown)
     End Sub
 
     Private Function Scalar(ByVal sql As String) As Integer

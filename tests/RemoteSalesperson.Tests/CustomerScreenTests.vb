@@ -193,6 +193,78 @@ Public Class CustomerScreenTests
         Assert.Equal(Today.ToString("yyyyMMdd"), New MemoDB(Con, "").GetMemo("01", "ABC", "NOTE").MemoDate)
     End Sub
 
+    ' An unfinished order that cannot be read at startup is reported, and the customer screen opens.
+    <Fact>
+    Public Sub AnUnreadableUnfinishedOrderIsReportedAtStartup()
+        Exec("CREATE TABLE tmpSO_SalesOrderHeader_HTMS(SalesOrderNo nvarchar(7))")
+        OnUiThread(Sub()
+                       Using boxes As New MessageBoxes()
+                           Dim gui As GUIProcessor = StartProgram()
+                           Assert.Equal({"Error in loading the whole order list"}, boxes.Texts)
+                           Assert.True(gui.Customer.Visible)
+                       End Using
+                   End Sub)
+    End Sub
+
+    ' While a customer or contact is edited, a lookup or a browse asks to save first: Cancel, or a
+    ' Yes whose save fails, keeps the edit on screen and opens no other record.
+    <Theory>
+    <InlineData("txtEmail", "btnLookup", "Cancel")>
+    <InlineData("txtEmail", "btnNextRec", "Yes")>
+    <InlineData("txtContactEmail", "btnLookup", "Cancel")>
+    <InlineData("txtContactEmail", "btnLookup", "Yes")>
+    Public Sub AnEditIsKeptUnlessSavedOrDropped(ByVal field As String, ByVal button As String, ByVal answer As String)
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       LoadAbc(gui)
+                       Dim shown As New List(Of String)
+                       Dim edit As Action(Of Form) = Sub(screen)
+                                                         Find(Of Button)(screen, "btnEdit").PerformClick()
+                                                         Find(Of TextBox)(screen, field).Text = "pat"
+                                                         Using boxes As New MessageBoxes(answer, "OK")
+                                                             Raise(Find(Of Control)(screen, button), "OnClick", EventArgs.Empty)
+                                                         End Using
+                                                         shown.AddRange({Find(Of TextBox)(screen, field).Text, Find(Of Control)(screen, "btnAccept").Visible.ToString(),
+                                                                         Application.OpenForms.OfType(Of LibraryMaster.Lookup)().Any(Function(l) l.Visible).ToString()})
+                                                     End Sub
+                       If field = "txtEmail" Then
+                           edit(gui.Customer)
+                           shown.Add(Find(Of TextBox)(gui.Customer, "txtCustomerNo").Text)
+                       Else
+                           OpenContacts(gui, Sub(contacts)
+                                                 Enter(Find(Of TextBox)(contacts, "txtContactCode"), "JSMITH")
+                                                 edit(contacts)
+                                                 shown.Add(Find(Of TextBox)(contacts, "txtContactCode").Text)
+                                                 contacts.Close()
+                                             End Sub)
+                       End If
+                       Assert.Equal({"pat", "True", "False", If(field = "txtEmail", "01-ABC", "JSMITH")}, shown)
+                   End Sub)
+    End Sub
+
+    ' A new customer, or a new contact, cancelled with none shown before leaves nothing to edit.
+    <Fact>
+    Public Sub ANewRecordCancelledWithNoneBeforeLeavesNothingToEdit()
+        OnUiThread(Sub()
+                       Dim gui As GUIProcessor = StartProgram()
+                       Dim contactEdit As Boolean = True
+                       Using boxes As New MessageBoxes("OK", "OK")
+                           TypeCustomer(gui, "01new")
+                           Find(Of Button)(gui.Customer, "btnCancel").PerformClick()
+                           Assert.False(Find(Of Button)(gui.Customer, "btnEdit").Enabled)
+
+                           TypeCustomer(gui, "01bay")
+                           OpenContacts(gui, Sub(contacts)
+                                                 Enter(Find(Of TextBox)(contacts, "txtContactCode"), "buyer")
+                                                 Find(Of Button)(contacts, "btnCancel").PerformClick()
+                                                 contactEdit = Find(Of Button)(contacts, "btnEdit").Enabled
+                                                 contacts.Close()
+                                             End Sub)
+                       End Using
+                       Assert.False(contactEdit)
+                   End Sub)
+    End Sub
+
     ' Closing a modal screen, the pop-up memo or the price screen, by its window's close ends the
     ' program: Sub Main's Application.Run returns.
     <Theory>
