@@ -110,10 +110,7 @@ Public Class OrderEntryTests
         Exec("INSERT INTO SO_SalesOrderDetail_HTMS VALUES ('0000041000', '0000041', '000', '1', 'WIDGET', 'Steel widget', 'EACH', 'Y', '', 9, 11, 99, 1, 0, 'N', '001', '', 0)")
         Exec("INSERT INTO SO_SalesOrderDetail_HTMS VALUES ('0000041001', '0000041', '001', '4', '/C', '', '', 'N', '', 0, 0, 0, 0, 0, 'N', '', 'Call first', 0)")
         Dim gui As GUIProcessor = StartProgram()
-        gui.showOrderList()
-        Dim list As DataGrid = Find(Of DataGrid)(gui.OrderList, "dgOrderList")
-        list.CurrentRowIndex = 0
-        Raise(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        ReopenOrder(gui)
 
         Assert.Equal("0000041", Find(Of TextBox)(gui.OrderEntry, "txtOrderNo").Text)
         Dim shown As DataTable = Find(Of DataGrid)(gui.OrderEntry, "dgLines").DataSource
