@@ -1,4 +1,4 @@
-// A short example of the host's part for 008_SY058CCC: a payment screen that holds
+// A short example of the host's part for SY058CCC: a payment screen that holds
 // CardPaymentControl, sets the inputs a host sets, and shows the Pvx* results of the control's
 // authorization. A button creates SY058CCCSWIPE the way a host does, which runs its licence check.
 // App.config points the gateway and licence URLs at the stand-in (stubs/PaymentGateway, port 8790).

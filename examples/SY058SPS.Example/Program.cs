@@ -1,4 +1,4 @@
-// Example: does the host's part for 009. It creates SY058SPS.SY058SPS, whose service URLs App.config
+// Example: does the host's part for SY058SPS. It creates SY058SPS.SY058SPS, whose service URLs App.config
 // points at the gateway stand-in (stubs/PaymentGateway, port 8790), and prints each answer.
 using System;
 

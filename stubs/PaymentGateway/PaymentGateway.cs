@@ -1,6 +1,6 @@
 // Stand-in for the payment gateway's SOAP web services (TRANSACTION_PROCESSING, RECURRING, DEBIT_CARD,
-// VTERM_REPORTING, called by 009_SY058SPS) and for the licence web service (wsmelvoria, called by
-// 008_SY058CCC). It is not the gateway: it moves no money and keeps nothing after it stops.
+// VTERM_REPORTING, called by SY058SPS) and for the licence web service (wsmelvoria, called by
+// SY058CCC). It is not the gateway: it moves no money and keeps nothing after it stops.
 //
 //   mono PaymentGateway.exe <port>        listens on http://127.0.0.1:<port>/ only
 //

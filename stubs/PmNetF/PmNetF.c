@@ -1,5 +1,5 @@
 /*
- * PmNetF.c - a stand-in for PmNetF.dll, the native print library that 006_VelteMex wraps
+ * PmNetF.c - a stand-in for PmNetF.dll, the native print library that VelteMex wraps
  * (a printer driver's library; it is not rebuilt here). Built with gcc as libPmNetF.so beside
  * the assemblies (see PmNetF.targets), where Mono finds it for DllImport("PmNetF.dll").
  * It exports the functions the wrappers import, with their signatures. The library is licensed

@@ -1,10 +1,10 @@
-// Stand-in for the office server that CF Sync (002) talks to through 003's XML-RPC client.
+// Stand-in for the office server that CF Sync talks to through PvxXmlRPCLib's XML-RPC client.
 // It is not the real server: it plays a script of commands and prints what the device answers.
 //
 // Start:  mono SyncServer.exe <port> [script file]
 //   Listens on 127.0.0.1:<port> only. The script defaults to sample-sync.txt beside SyncServer.exe;
 //   a relative script path is looked up in the current folder, then beside SyncServer.exe.
-//   One port serves both of 003's transports: a connection that starts with "OK" is the socket
+//   One port serves both of PvxXmlRPCLib's transports: a connection that starts with "OK" is the socket
 //   transport (command-line mode: "OK" handshake, then bare methodCall / methodResponse documents
 //   on the same connection); one that starts with an HTTP request is the web transport
 //   (window mode: POST /XMLRPC).

@@ -82,7 +82,7 @@ Public MustInherit Class DeviceDatabase
         Rows("SPCUserPreferences_HTMS", "A,DefaultPrintCopies", "1|1")
         Table("AR_Options_HTMS", "A", "Divisions CreditLimitChecking")
         Rows("AR_Options_HTMS", "A,Divisions,CreditLimitChecking", "1|Y|N")
-        ' The order tables take the column order of 001's temp tables, which BatchInsert copies
+        ' The order tables take the column order of the data layer's temp tables, which BatchInsert copies
         ' with SELECT *.
         Exec("CREATE TABLE SO_SalesOrderHeader_HTMS(AAAAAAA nvarchar(7) PRIMARY KEY, SalesOrderNo nvarchar(7), OrderDate nvarchar(8), " &
              "OrderType nvarchar(1), ARDivisionNo nvarchar(2), CustomerNo nvarchar(7), ConfirmTo nvarchar(30), ShipToCode nvarchar(4), " &
