@@ -1198,7 +1198,7 @@ namespace SY058SPS
             // Select compares the column named "reference". Column-name lookup in a DataTable
             // filter is case-insensitive unless two columns differ only in case.
             selRows = m_dt.Select(conditions);
-            if ((Convert.ToInt32(selRows.Length) > 0))
+            if (selRows.Length > 0)
             {
                 foreach ( DataRow row in selRows)
                 {
