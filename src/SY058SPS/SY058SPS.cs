@@ -1335,10 +1335,8 @@ namespace SY058SPS
         /// </summary>
         public DataSet Create_Recurring_Bankcard_Payer(string M_ID, string M_KEY, int CUSTOMER_ID, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, string CARDNUMBER, string CARD_EXP_MONTH, string CARD_EXP_YEAR)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_BANKCARD_PAYER(M_ID, M_KEY, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, CARDNUMBER, CARD_EXP_MONTH, CARD_EXP_YEAR);
-            return m_ds;
+            return svc.CREATE_RECURRING_BANKCARD_PAYER(M_ID, M_KEY, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, CARDNUMBER, CARD_EXP_MONTH, CARD_EXP_YEAR);
         }
         public string[] View_Recurring_Schedule_Listing(string M_ID, string M_KEY)
         {
@@ -1385,15 +1383,12 @@ namespace SY058SPS
         public bool Delete_vt_Payer(string M_ID, string M_KEY, int PAYER_ID)
         {
             RECURRING svc = new RECURRING();
-            bool blnDeleted = svc.DELETE_VT_PAYER(M_ID, M_KEY, PAYER_ID);
-            return blnDeleted;
+            return svc.DELETE_VT_PAYER(M_ID, M_KEY, PAYER_ID);
         }
         public DataSet Create_Recurring_Customer(string M_ID, string M_KEY, int CUSTOMER_TYPE, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string TELEPHONE, string FAX, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, int HOLD, string HOLD_MESSAGE, string REFERENCE)
         {
-            DataSet m_set = new DataSet();
             RECURRING svc = new RECURRING();
-            m_set = svc.CREATE_RECURRING_CUSTOMER(M_ID, M_KEY, CUSTOMER_TYPE, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, TELEPHONE, FAX, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, HOLD, HOLD_MESSAGE, REFERENCE);
-            return m_set;
+            return svc.CREATE_RECURRING_CUSTOMER(M_ID, M_KEY, CUSTOMER_TYPE, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, TELEPHONE, FAX, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, HOLD, HOLD_MESSAGE, REFERENCE);
         }
         public string[] Search_Recurring_Daily_Schedule(string M_ID, string M_KEY, int DAILY_INTERVAL, int NON_BUSINESS_DAYS)
         {
@@ -1435,10 +1430,8 @@ namespace SY058SPS
         }
         public DataSet Create_Recurring_Group(string M_ID, string M_KEY, string GROUP_DESCRIPTION)
         {
-            DataSet m_set = new DataSet();
             RECURRING svc = new RECURRING();
-            m_set = svc.CREATE_RECURRING_GROUP(M_ID, M_KEY, GROUP_DESCRIPTION);
-            return m_set;
+            return svc.CREATE_RECURRING_GROUP(M_ID, M_KEY, GROUP_DESCRIPTION);
         }
         public string[] View_Recurring_Transaction_Listing(string M_ID, string M_KEY, int ACTIVE, int GROUP_ID, int SCHEDULE_ID, int SORT)
         {
@@ -1523,10 +1516,8 @@ namespace SY058SPS
         }
         public DataSet Update_Recurring_Customer(string M_ID, string M_KEY, int CUSTOMER_ID, int CUSTOMER_TYPE, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string TELEPHONE, string FAX, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, int HOLD, string HOLD_MESSAGE, string REFERENCE)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.UPDATE_RECURRING_CUSTOMER(M_ID, M_KEY, CUSTOMER_ID, CUSTOMER_TYPE, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, TELEPHONE, FAX, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, HOLD, HOLD_MESSAGE, REFERENCE);
-            return m_ds;
+            return svc.UPDATE_RECURRING_CUSTOMER(M_ID, M_KEY, CUSTOMER_ID, CUSTOMER_TYPE, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, TELEPHONE, FAX, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, HOLD, HOLD_MESSAGE, REFERENCE);
         }
         /// <summary>
         /// The argument order must match the service exactly. Many adjacent parameters are ints or
@@ -1534,17 +1525,13 @@ namespace SY058SPS
         /// </summary>
         public DataSet Create_Recurring_VirtualCheck_Payer_And_Transaction(string M_ID, string M_KEY, int ACTIVE, int CUSTOMER_ID, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, string RTE, string ACCOUNT, string ACCOUNT_TYPE, int GROUP_ID, int SCHEDULE_ID, double AMOUNT, string T_CODE, int TIMES_TO_PROCESS, int INDEFINITE, string REFERENCE, string ORIGINATOR_ID, string ORIGINATOR_TRAN_CLASS, string START_DATE)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_VIRTUALCHECK_PAYER_AND_TRANSACTION(M_ID, M_KEY, ACTIVE, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, RTE, ACCOUNT, ACCOUNT_TYPE, GROUP_ID, SCHEDULE_ID, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, ORIGINATOR_ID, ORIGINATOR_TRAN_CLASS, START_DATE);
-            return m_ds;
+            return svc.CREATE_RECURRING_VIRTUALCHECK_PAYER_AND_TRANSACTION(M_ID, M_KEY, ACTIVE, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, RTE, ACCOUNT, ACCOUNT_TYPE, GROUP_ID, SCHEDULE_ID, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, ORIGINATOR_ID, ORIGINATOR_TRAN_CLASS, START_DATE);
         }
         public DataSet Create_Recurring_Monthly_Schedule(string M_ID, string M_KEY, string SCHEDULE_DESCRIPTION, int MONTHLY_INTERVAL, int DAY_OF_MONTH, int NON_BUSINESS_DAYS, int START_OFFSET)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_MONTHLY_SCHEDULE(M_ID, M_KEY, SCHEDULE_DESCRIPTION, MONTHLY_INTERVAL, DAY_OF_MONTH, NON_BUSINESS_DAYS, START_OFFSET);
-            return m_ds;
+            return svc.CREATE_RECURRING_MONTHLY_SCHEDULE(M_ID, M_KEY, SCHEDULE_DESCRIPTION, MONTHLY_INTERVAL, DAY_OF_MONTH, NON_BUSINESS_DAYS, START_OFFSET);
         }
         public string[] View_Recurring_Group_Listing(string M_ID, string M_KEY)
         {
@@ -1609,17 +1596,13 @@ namespace SY058SPS
         }
         public DataSet Set_Recurring_Start_Date(string M_ID, string M_KEY, int PAYER_ID, string STARTDATE)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.SET_RECURRING_START_DATE(M_ID, M_KEY, PAYER_ID, STARTDATE);
-            return m_ds;
+            return svc.SET_RECURRING_START_DATE(M_ID, M_KEY, PAYER_ID, STARTDATE);
         }
         public DataSet Update_Recurring_Bankcard_Payer(string M_ID, string M_KEY, int PAYER_ID, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, string CARDNUMBER, string CARD_EXP_MONTH, string CARD_EXP_YEAR)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.UPDATE_RECURRING_BANKCARD_PAYER(M_ID, M_KEY, PAYER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, CARDNUMBER, CARD_EXP_MONTH, CARD_EXP_YEAR);
-            return m_ds;
+            return svc.UPDATE_RECURRING_BANKCARD_PAYER(M_ID, M_KEY, PAYER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, CARDNUMBER, CARD_EXP_MONTH, CARD_EXP_YEAR);
         }
         /// <summary>
         /// Authorisation only against a stored payer, flattened the same way as
@@ -1646,10 +1629,8 @@ namespace SY058SPS
         }
         public DataSet Create_Recurring_VirtualCheck_Payer(string M_ID, string M_KEY, int CUSTOMER_ID, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, string RTE, string ACCOUNT, string ACCOUNT_TYPE)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_VIRTUALCHECK_PAYER(M_ID, M_KEY, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, RTE, ACCOUNT, ACCOUNT_TYPE);
-            return m_ds;
+            return svc.CREATE_RECURRING_VIRTUALCHECK_PAYER(M_ID, M_KEY, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, RTE, ACCOUNT, ACCOUNT_TYPE);
         }
         /// <summary>
         /// CUSTOMER_ID is a string here but an int in the other recurring methods.
@@ -1694,17 +1675,13 @@ namespace SY058SPS
         }
         public DataSet Create_Recurring_Daily_Schedule(string M_ID, string M_KEY, string SCHEDULE_DESCRIPTION, int DAILY_INTERVAL, string START_DATE, int NON_BUSINESS_DAYS)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_DAILY_SCHEDULE(M_ID, M_KEY, SCHEDULE_DESCRIPTION, DAILY_INTERVAL, START_DATE, NON_BUSINESS_DAYS);
-            return m_ds;
+            return svc.CREATE_RECURRING_DAILY_SCHEDULE(M_ID, M_KEY, SCHEDULE_DESCRIPTION, DAILY_INTERVAL, START_DATE, NON_BUSINESS_DAYS);
         }
         public DataSet Create_Recurring_Bankcard_Payer_And_Transaction(string M_ID, string M_KEY, int ACTIVE, int CUSTOMER_ID, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, string CARDNUMBER, string CARD_EXP_MONTH, string CARD_EXP_YEAR, int GROUP_ID, int SCHEDULE_ID, double AMOUNT, string T_CODE, int TIMES_TO_PROCESS, int INDEFINITE, string REFERENCE, string START_DATE)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_BANKCARD_PAYER_AND_TRANSACTION(M_ID, M_KEY, ACTIVE, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, CARDNUMBER, CARD_EXP_MONTH, CARD_EXP_YEAR, GROUP_ID, SCHEDULE_ID, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, START_DATE);
-            return m_ds;
+            return svc.CREATE_RECURRING_BANKCARD_PAYER_AND_TRANSACTION(M_ID, M_KEY, ACTIVE, CUSTOMER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, CARDNUMBER, CARD_EXP_MONTH, CARD_EXP_YEAR, GROUP_ID, SCHEDULE_ID, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, START_DATE);
         }
         public string[] Search_Recurring_Monthly_Schedule(string M_ID, string M_KEY, int MONTHLY_INTERVAL, int DAY_OF_MONTH, int NON_BUSINESS_DAYS, int START_OFFSET)
         {
@@ -1727,10 +1704,8 @@ namespace SY058SPS
         }
         public DataSet Update_Recurring_Transaction(string M_ID, string M_KEY, int RECURRING_ID, int CUSTOMER_ID, int PAYER_ID, int GROUP_ID, int SCHEDULE_ID, int ACTIVE, double AMOUNT, string T_CODE, int TIMES_TO_PROCESS, int INDEFINITE, string REFERENCE, string ORIGINATOR_ID, string ORIGINATOR_TRAN_CLASS)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.UPDATE_RECURRING_TRANSACTION(M_ID, M_KEY, RECURRING_ID, CUSTOMER_ID, PAYER_ID, GROUP_ID, SCHEDULE_ID, ACTIVE, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, ORIGINATOR_ID, ORIGINATOR_TRAN_CLASS);
-            return m_ds;
+            return svc.UPDATE_RECURRING_TRANSACTION(M_ID, M_KEY, RECURRING_ID, CUSTOMER_ID, PAYER_ID, GROUP_ID, SCHEDULE_ID, ACTIVE, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, ORIGINATOR_ID, ORIGINATOR_TRAN_CLASS);
         }
         public string[] View_Recurring_Customer_Listing(string M_ID, string M_KEY)
         {
@@ -1757,10 +1732,8 @@ namespace SY058SPS
         /// </summary>
         public DataSet Update_Recurring_VirtualCheck_Payer(string M_ID, string M_KEY, int PAYER_ID, string FIRST_NAME, string LAST_NAME, string ADDRESS, string CITY, string STATE, string ZIP, string COUNTRY, string EMAIL_ADDRESS, string SHIPPING_RECIPIENT, string SHIPPING_ADDRESS, string SHIPPING_CITY, string SHIPPING_STATE, string SHIPPING_ZIP, string SHIPPING_COUNTRY, string ACCOUNT_TYPE, string ROUTING_NUMBER, string ACCOUNT_NUMBER)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.UPDATE_RECURRING_VIRTUALCHECK_PAYER(M_ID, M_KEY, PAYER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, ACCOUNT_TYPE, ROUTING_NUMBER, ACCOUNT_NUMBER);
-            return m_ds;
+            return svc.UPDATE_RECURRING_VIRTUALCHECK_PAYER(M_ID, M_KEY, PAYER_ID, FIRST_NAME, LAST_NAME, ADDRESS, CITY, STATE, ZIP, COUNTRY, EMAIL_ADDRESS, SHIPPING_RECIPIENT, SHIPPING_ADDRESS, SHIPPING_CITY, SHIPPING_STATE, SHIPPING_ZIP, SHIPPING_COUNTRY, ACCOUNT_TYPE, ROUTING_NUMBER, ACCOUNT_NUMBER);
         }
         public string[] View_Recurring_VirtualCheck_Processed(string M_ID, string M_KEY, string StartDate, string EndDate)
         {
@@ -1802,10 +1775,8 @@ namespace SY058SPS
         }
         public DataSet Create_Recurring_Transaction(string M_ID, string M_KEY, int CUSTOMER_ID, int PAYER_ID, int GROUP_ID, int SCHEDULE_ID, double AMOUNT, string T_CODE, int TIMES_TO_PROCESS, int INDEFINITE, string REFERENCE, string ORIGINATOR_ID, string ORIGINATOR_TRAN_CLASS)
         {
-            DataSet m_ds = new DataSet();
             RECURRING svc = new RECURRING();
-            m_ds = svc.CREATE_RECURRING_TRANSACTION(M_ID, M_KEY, CUSTOMER_ID, PAYER_ID, GROUP_ID, SCHEDULE_ID, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, ORIGINATOR_ID, ORIGINATOR_TRAN_CLASS);
-            return m_ds;
+            return svc.CREATE_RECURRING_TRANSACTION(M_ID, M_KEY, CUSTOMER_ID, PAYER_ID, GROUP_ID, SCHEDULE_ID, AMOUNT, T_CODE, TIMES_TO_PROCESS, INDEFINITE, REFERENCE, ORIGINATOR_ID, ORIGINATOR_TRAN_CLASS);
         }
         /// <summary>
         /// Debit card methods use the DEBIT_CARD client and the flattened layout. They never update
