@@ -112,31 +112,19 @@ namespace VelteMex.ReportLayout_NET
 		/// </summary>
 		public int Destroy()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutDestroyF();
-		
-			return ret;
+			return ReportLayoutDestroyF();
 		}
 
 		/// <param name="strTitle">Title for the report (displayed in list of reports within Print Manager Plus 5)</param>
 		public int Begin(string strTitle)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutBeginF(strTitle);
-		
-			return ret;
+			return ReportLayoutBeginF(strTitle);
 		}
 
 		/// <param name="nNumToSkip">Number of lines to skip</param>
 		public int SkipLines(int nNumToSkip)
 		{
-			int ret = 0;
-		
-			ret = ReportLayoutSkipLinesF(nNumToSkip);
-		
-			return ret;
+			return ReportLayoutSkipLinesF(nNumToSkip);
 		}
 
 		/// <param name="strText">Text to add to report</param>
@@ -147,11 +135,7 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="nItalic">0=Not italic; 1=Italic</param>
 		public int AddText(string strText, int nAlign, string strFontTypeface, int nPointSize, int nBold, int nItalic)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddTextF(strText, nAlign, strFontTypeface, nPointSize, nBold, nItalic);
-		
-			return ret;
+			return ReportLayoutAddTextF(strText, nAlign, strFontTypeface, nPointSize, nBold, nItalic);
 		}
 
 		/// <param name="hBitmap">Handle to GDI image</param>
@@ -160,49 +144,29 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="nAlignment">Alignment</param>
         private int AddBitmap(long hBitmap, int nWidthInPixels, int nHeightInPixels, int nAlignment)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddBitmapF(hBitmap, nWidthInPixels, nHeightInPixels, nAlignment);
-		
-			return ret;
+			return ReportLayoutAddBitmapF(hBitmap, nWidthInPixels, nHeightInPixels, nAlignment);
 		}
 
 		/// <param name="nWidthInPct">Width of table in %</param>
 		/// <param name="nDrawBorders">0=Draw no borders; 1=Draw borders</param>
 		public int BeginTable(int nWidthInPct, int nDrawBorders)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutBeginTableF(nWidthInPct, nDrawBorders);
-		
-			return ret;
+			return ReportLayoutBeginTableF(nWidthInPct, nDrawBorders);
 		}
 
 		public int EndTable()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutEndTableF();
-		
-			return ret;
+			return ReportLayoutEndTableF();
 		}
 
 		public int BeginTableRow()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutBeginTableRowF();
-		
-			return ret;
+			return ReportLayoutBeginTableRowF();
 		}
 
 		public int EndTableRow()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutEndTableRowF();
-		
-			return ret;
+			return ReportLayoutEndTableRowF();
 		}
 
 		/// <param name="strText">Text</param>
@@ -215,11 +179,7 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="nDrawBorders">0=No borders; 1=Borders</param>
 		public int AddTableCell(string strText, int nWidthInPct, int nAlign, string strFontTypeface, int nPointSize, int nBold, int nItalic, int nDrawBorders)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddTableCellF(strText, nWidthInPct, nAlign, strFontTypeface, nPointSize, nBold, nItalic, nDrawBorders);
-		
-			return ret;
+			return ReportLayoutAddTableCellF(strText, nWidthInPct, nAlign, strFontTypeface, nPointSize, nBold, nItalic, nDrawBorders);
 		}
 
 		/// <param name="hBitmap">Handle to GDI image</param>
@@ -230,20 +190,12 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="nDrawBorders">0=No borders; 1=Borders</param>
         private int AddTableCellBitmap(long hBitmap, int nWidthInPixels, int nHeightInPixels, int nWidthInPct, int nAlign, int nDrawBorders)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddTableCellBitmapF(hBitmap, nWidthInPixels, nHeightInPixels, nWidthInPct, nAlign, nDrawBorders);
-		
-			return ret;
+			return ReportLayoutAddTableCellBitmapF(hBitmap, nWidthInPixels, nHeightInPixels, nWidthInPct, nAlign, nDrawBorders);
 		}
 
 		public int End()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutEndF();
-		
-			return ret;
+			return ReportLayoutEndF();
 		}
 
 		/// <summary>
@@ -251,11 +203,7 @@ namespace VelteMex.ReportLayout_NET
 		/// </summary>
 		public int Execute()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutExecuteF();
-		
-			return ret;
+			return ReportLayoutExecuteF();
 		}
 
 		/// <summary>
@@ -264,30 +212,18 @@ namespace VelteMex.ReportLayout_NET
 		/// </summary>
 		public int GetPageWidth()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutGetPageWidthF();
-		
-			return ret;
+			return ReportLayoutGetPageWidthF();
 		}
 
 		public int GetPageHeight()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutGetPageHeightF();
-		
-			return ret;
+			return ReportLayoutGetPageHeightF();
 		}
 
 		/// <param name="strRawData">RAW data to add to report</param>
 		public int AddRaw(string strRawData)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddRawF(strRawData);
-		
-			return ret;
+			return ReportLayoutAddRawF(strRawData);
 		}
 
 		/// <param name="strBarcodeType">Type (See documentation)</param>
@@ -299,11 +235,7 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="strFlags">Flags (See documentation)</param>
 		public int AddBarcode(string strBarcodeType, string strData, int height, int narrowBarWidth, int wideBarWidth, int textVisible, string strFlags)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddBarcodeF(strBarcodeType, strData, height, narrowBarWidth, wideBarWidth, textVisible, strFlags);
-		
-			return ret;
+			return ReportLayoutAddBarcodeF(strBarcodeType, strData, height, narrowBarWidth, wideBarWidth, textVisible, strFlags);
 		}
 
 		/// <param name="strLogoID">Logo ID (See documentation)</param>
@@ -312,31 +244,19 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="strFlags">Flags (See documentation)</param>
 		public int AddLogo(string strLogoID, int nWidth, int nHeight, string strFlags)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddLogoF(strLogoID, nWidth, nHeight, strFlags);
-		
-			return ret;
+			return ReportLayoutAddLogoF(strLogoID, nWidth, nHeight, strFlags);
 		}
 
 		public int PageBreak()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutPageBreakF();
-		
-			return ret;
+			return ReportLayoutPageBreakF();
 		}
 
 		/// <param name="nOption">Option</param>
 		/// <param name="strOptionParam">Parameters for option</param>
 		public int SetOption(int nOption, string strOptionParam)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutSetOptionF(nOption, strOptionParam);
-		
-			return ret;
+			return ReportLayoutSetOptionF(nOption, strOptionParam);
 		}
 
 		/// <param name="strFileName">Image filename</param>
@@ -346,11 +266,7 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="strFlags">Flags (See documentation)</param>
 		public int AddImage(string strFileName, int nWidthInPixels, int nHeightInPixels, int nAlignment, string strFlags)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddImageF(strFileName, nWidthInPixels, nHeightInPixels, nAlignment, strFlags);
-		
-			return ret;
+			return ReportLayoutAddImageF(strFileName, nWidthInPixels, nHeightInPixels, nAlignment, strFlags);
 		}
 
 		/// <param name="strFileName">Image filename</param>
@@ -362,50 +278,30 @@ namespace VelteMex.ReportLayout_NET
 		/// <param name="strFlags">Flags (See documentation)</param>
 		public int AddTableCellImage(string strFileName, int nWidthInPixels, int nHeightInPixels, int nWidthInPct, int nAlign, int nDrawBorders, string strFlags)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutAddTableCellImageF(strFileName, nWidthInPixels, nHeightInPixels, nWidthInPct, nAlign, nDrawBorders, strFlags);
-		
-			return ret;
+			return ReportLayoutAddTableCellImageF(strFileName, nWidthInPixels, nHeightInPixels, nWidthInPct, nAlign, nDrawBorders, strFlags);
 		}
 
 		/// <param name="strFreq">At what frequency should header reprint? (See documentation)</param>
 		/// <param name="strFlags">Flags (See documentation)</param>
 		public int BeginHeader(string strFreq, string strFlags)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutBeginHeaderF(strFreq, strFlags);
-
-			return ret;
+			return ReportLayoutBeginHeaderF(strFreq, strFlags);
 		}
 
 		public int EndHeader()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutEndHeaderF();
-		
-			return ret;
+			return ReportLayoutEndHeaderF();
 		}
 
 		/// <param name="strFlags">Flags (See documentation)</param>
 		public int BeginFooter(string strFlags)
 		{
-			int ret = 0;
-
-			ret = ReportLayoutBeginFooterF(strFlags);
-		
-			return ret;
+			return ReportLayoutBeginFooterF(strFlags);
 		}
 
 		public int EndFooter()
 		{
-			int ret = 0;
-
-			ret = ReportLayoutEndFooterF();
-		
-			return ret;
+			return ReportLayoutEndFooterF();
 		}
 	}
 }
