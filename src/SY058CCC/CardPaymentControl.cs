@@ -139,12 +139,12 @@ namespace SY058CCC
                                 if (cardLength >= 13 && cardLength <= 16)
                                 {
                                     ValidationLayer validateLayer = new ValidationLayer();
-                                    string cardNum = validateLayer.CreditCardIIN(cardLength, cardNumber);
+                                    string cardType = validateLayer.CreditCardIIN(cardLength, cardNumber);
 
                                     // && binds tighter than ||. The card passes when the host type
                                     // is "NOT ASSIGNED" and the IIN lookup found a type, or when
                                     // the host type equals the lookup result exactly.
-                                    if (strCreditCardType == "NOT ASSIGNED" && cardNum != "" || strCreditCardType == cardNum)
+                                    if (strCreditCardType == "NOT ASSIGNED" && cardType != "" || strCreditCardType == cardType)
                                     {
                                         string firstTwoDigits = txtCardNumber.Text.Substring(0, 2);
                                         if (validateForm())
@@ -313,8 +313,8 @@ namespace SY058CCC
                                     // four characters of the third field. Example:
                                     // "%B1234567890123456^NAME^2704..." gives "3456" and "2704".
                                     string[] track_2_data = t_data.Split('^');
-                                    var realorkens = t_data.IndexOf("^");
-                                    string last4 = t_data.Substring(realorkens - 4, 4);
+                                    var caretIndex = t_data.IndexOf("^");
+                                    string last4 = t_data.Substring(caretIndex - 4, 4);
                                     string expDate = track_2_data[2].Substring(0, 4);
                                     // When Last4Required is 1, the typed digits must equal those
                                     // read from the track, or nothing is sent.
@@ -713,11 +713,11 @@ namespace SY058CCC
                     else
                     {
 
-                        string cardNum = validate.CreditCardIIN(txtCardNumber.Text.Length, txtCardNumber.Text);
+                        string cardType = validate.CreditCardIIN(txtCardNumber.Text.Length, txtCardNumber.Text);
 
                         // Same card type rule as AuthorizeFunction: "NOT ASSIGNED" accepts any
                         // recognized type, otherwise the types must be equal.
-                        if (strCreditCardType == "NOT ASSIGNED" && cardNum != "" || strCreditCardType == cardNum)
+                        if (strCreditCardType == "NOT ASSIGNED" && cardType != "" || strCreditCardType == cardType)
                         {
                             errHandler.SetError(this.txtCardNumber, "");
                         }
@@ -933,7 +933,7 @@ namespace SY058CCC
             bool retValue = true;
             arrErrorMsg = new ArrayList();
             isValidToProcess = new ArrayList();
-            string fieldN = "";
+            string missingFields = "";
             
             //Validations for cc form when entered via swipe
             if (isSwipe)
@@ -951,7 +951,7 @@ namespace SY058CCC
                     {
                         arrErrorMsg.Add("Last 4 digits are required.");
                         isValidToProcess.Add(false);
-                        fieldN += "Last 4 Digits" + System.Environment.NewLine;
+                        missingFields += "Last 4 Digits" + System.Environment.NewLine;
                     }
                 }
                 else
@@ -970,7 +970,7 @@ namespace SY058CCC
                     {
                         arrErrorMsg.Add("Zip code is required");
                         isValidToProcess.Add(false);
-                        fieldN += "Zip Code";
+                        missingFields += "Zip Code";
                     }
                 }
                 else
@@ -985,7 +985,7 @@ namespace SY058CCC
                 {
                     isValidToProcess.Add(false);
                     arrErrorMsg.Add("Expiration date is required");
-                    fieldN = "Expiration Date" + System.Environment.NewLine;
+                    missingFields = "Expiration Date" + System.Environment.NewLine;
                 }
 
                 if (CVVRequired == 1)
@@ -994,7 +994,7 @@ namespace SY058CCC
                     {
                         isValidToProcess.Add(false);
                         arrErrorMsg.Add("Validation code is required");
-                        fieldN += "Validation Code" + System.Environment.NewLine;
+                        missingFields += "Validation Code" + System.Environment.NewLine;
                     }
                 }
                 else
@@ -1013,7 +1013,7 @@ namespace SY058CCC
                     {
                         arrErrorMsg.Add("Card holder name is required");
                         isValidToProcess.Add(false);
-                        fieldN += "Cardholder Name" + System.Environment.NewLine;
+                        missingFields += "Cardholder Name" + System.Environment.NewLine;
                     }
                 }
                 else
@@ -1028,14 +1028,14 @@ namespace SY058CCC
                     {
                         arrErrorMsg.Add("Street address is required");
                         isValidToProcess.Add(false);
-                        fieldN += "Street Address" + System.Environment.NewLine;
+                        missingFields += "Street Address" + System.Environment.NewLine;
                     }
 
                     if (string.IsNullOrEmpty(txtCity.Text))
                     {
                         arrErrorMsg.Add("City is required");
                         isValidToProcess.Add(false);
-                        fieldN += "City" + System.Environment.NewLine;
+                        missingFields += "City" + System.Environment.NewLine;
                     }
 
                     // Street, city and state are copied together only when a state is present, so
@@ -1044,7 +1044,7 @@ namespace SY058CCC
                     {
                         arrErrorMsg.Add("State is required");
                         isValidToProcess.Add(false);
-                        fieldN += "State" + System.Environment.NewLine;
+                        missingFields += "State" + System.Environment.NewLine;
                     }
                     else
                     {
@@ -1075,7 +1075,7 @@ namespace SY058CCC
                     {
                         arrErrorMsg.Add("Zip code is required");
                         isValidToProcess.Add(false);
-                        fieldN += "Zip Code";
+                        missingFields += "Zip Code";
                     }
                 }
                 else
@@ -1088,7 +1088,7 @@ namespace SY058CCC
             if (isValidToProcess.Contains(false))
             {
                 retValue = false;
-                DisplayMessage("Please complete the following fields: " + System.Environment.NewLine + fieldN + System.Environment.NewLine + "Code: 723021");
+                DisplayMessage("Please complete the following fields: " + System.Environment.NewLine + missingFields + System.Environment.NewLine + "Code: 723021");
             }
             else
             {
