@@ -65,11 +65,11 @@ namespace SY058CCC
         private int iLast4Required = 0;
         private int iAddressRequired = 0;
         private int iNameRequired = 0;
-        private int iZipCode = 0;
+        private int iZipCodeRequired = 0;
         private int iCVVRequired = 0;
         private int iTimeOut = 1;
         private int iReturn = 0;
-        private bool icardChanged = false;
+        private bool bCardChanged = false;
         string strNameCard = string.Empty;
         string strAddress = string.Empty;
         string strCity = string.Empty;
@@ -1896,18 +1896,18 @@ namespace SY058CCC
         }
 
         /// <summary>
-        /// Backed by iZipCode. 1 means a zip code is required, and 0 means it is not.
+        /// Backed by iZipCodeRequired. 1 means a zip code is required, and 0 means it is not.
         /// </summary>
         [ComVisible(true)]
         public int ZipCodeRequired
         {
             get
             {
-                return iZipCode;
+                return iZipCodeRequired;
             }
             set
             {
-                iZipCode = value;
+                iZipCodeRequired = value;
             }
         }
 
@@ -1964,11 +1964,11 @@ namespace SY058CCC
         {
             get
             {
-                return icardChanged;
+                return bCardChanged;
             }
             set
             {
-                icardChanged = value;
+                bCardChanged = value;
             }
         }
 

@@ -73,7 +73,7 @@ namespace SY058CCC
         private int iLast4Required          =  0;
         private int iAddressRequired        =  0;
         private int iNameRequired           =  0;
-        private int iZipCode                =  0;
+        private int iZipCodeRequired        =  0;
         private int iTimeOut                =  0;
 
         private string strNameCard          = string.Empty;
@@ -342,7 +342,7 @@ namespace SY058CCC
         ///1: Ask 
         ///</Summary>
         [ComVisible(true)]
-        public int ZipCodeRequired { set { this.iZipCode = value; } get { return this.iZipCode; } }
+        public int ZipCodeRequired { set { this.iZipCodeRequired = value; } get { return this.iZipCodeRequired; } }
 
         ///<summary>Get melvoRia version</summary>
         [ComVisible(true)]
