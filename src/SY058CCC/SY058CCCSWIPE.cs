@@ -459,9 +459,9 @@ namespace SY058CCC
         }
 
         //<summary>Display dialog notification</summary>
-        private void DisplayMessage(string p) 
+        private void DisplayMessage(string message) 
         { 
-            MessageBox.Show(p); 
+            MessageBox.Show(message); 
         }
 
         private void bw_Dowork(object sender, DoWorkEventArgs e)
@@ -1004,7 +1004,7 @@ namespace SY058CCC
         /// Masks the card text and locks entry. arrRetVal keeps the reply, so a later run sends no
         /// new request and a cancel reports that it is too late. The code argument is not read.
         /// </summary>
-        private void approvalResponsePinPad(string arrServiceRes)
+        private void approvalResponsePinPad(string responseCode)
         {
             this.txtTrackData.Text = "**** **** **** ****";
 
@@ -1015,7 +1015,7 @@ namespace SY058CCC
         /// ExDate and CardNumber are filled only here, so the host reads them as empty until this
         /// runs.
         /// </summary>
-        private void approvalResponse(string arrServiceRes, string exDate, string cardNumber)
+        private void approvalResponse(string responseCode, string exDate, string cardNumber)
         { 
             this.txtTrackData.Text = "**** **** **** ****";
 
@@ -1029,9 +1029,9 @@ namespace SY058CCC
         /// The message is built first because ErrorMessage is cleared straight after. Resetting
         /// arrRetVal lets the next authorization send a fresh request.
         /// </summary>
-        private void declinedResponse(string arrServiceRes)
+        private void declinedResponse(string responseCode)
         {
-            DisplayMessage("Unable to process (" + arrServiceRes + "). " + this.ErrorMessage);
+            DisplayMessage("Unable to process (" + responseCode + "). " + this.ErrorMessage);
 
             this.arrRetVal = new string[] { };
             this.ErrorMessage = "";
