@@ -131,8 +131,8 @@ namespace SY058CCC
                                 errHandler.SetError(this.txtCardNumber, "");
 
                                 //CARD NUMBER IS EXISTING
-                                var cardLength = txtCardNumber.Text.ToString().Length;
-                                string cardNumber = txtCardNumber.Text.ToString();
+                                var cardLength = txtCardNumber.Text.Length;
+                                string cardNumber = txtCardNumber.Text;
 
                                 // The length counts every character of the raw text, including any
                                 // spaces or separators typed with the digits.
@@ -226,7 +226,7 @@ namespace SY058CCC
 
                                                     // "E" is compared case-insensitively, while "X" and
                                                     // "A" must match exactly.
-                                                    if (response[0].ToString().ToUpper() == "E")
+                                                    if (response[0].ToUpper() == "E")
                                                     {
                                                         DisplayMessage("There was an error processing the credit card. Error details: " + ErrorMessage + "(" + response[1] + "). Code: 723037");
                                                         arrRetVal = new string[] { };// clear array
@@ -234,7 +234,7 @@ namespace SY058CCC
                                                         clearPartialFields();
                                                         clearPvxData();
                                                     }
-                                                    else if (response[0].ToString() == "X")
+                                                    else if (response[0] == "X")
                                                     {
                                                         DisplayMessage("Unable to process (" + response[1] + ").  Code:723045 " + ErrorMessage);
                                                         arrRetVal = new string[] { };// clear array
@@ -242,7 +242,7 @@ namespace SY058CCC
                                                         clearPartialFields();
                                                         clearPvxData();
                                                     }
-                                                    else if (response[0].ToString() == "A")
+                                                    else if (response[0] == "A")
                                                     {
                                                         // On approval, arrRetVal and the gateway code are
                                                         // kept. A later Authorize is refused at the top, and
@@ -388,7 +388,7 @@ namespace SY058CCC
                                                     DataLogicLayer dl = new DataLogicLayer();
                                                     ErrorMessage = dl.ResponseErrorMessage(response[1]);
 
-                                                    if (response[0].ToString().ToUpper() == "E")
+                                                    if (response[0].ToUpper() == "E")
                                                     {
                                                         DisplayMessage("There was an error processing the credit card. Error details: " + ErrorMessage + "(" + response[1] + "). Code:723043");
 
@@ -397,7 +397,7 @@ namespace SY058CCC
                                                         clearPartialFields();
                                                         clearPvxData();
                                                     }
-                                                    else if (response[0].ToString() == "X")
+                                                    else if (response[0] == "X")
                                                     {
                                                         DisplayMessage("Unable to process (" + response[1] + "). Code:723044" + ErrorMessage);
 
@@ -406,7 +406,7 @@ namespace SY058CCC
                                                         clearPartialFields();
                                                         clearPvxData();
                                                     }
-                                                    else if (response[0].ToString() == "A")
+                                                    else if (response[0] == "A")
                                                     {
                                                         txtReturnCode.Text = response[1];
                                                         txtApproveAmount.Text = string.Format("{0:C}", amount);
@@ -539,7 +539,7 @@ namespace SY058CCC
                         DataLogicLayer dl = new DataLogicLayer();
                         ErrorMessage = dl.ResponseErrorMessage(response[1]);
 
-                        if (response[0].ToString().ToUpper() == "E")
+                        if (response[0].ToUpper() == "E")
                         {
                             DisplayMessage("There was an error processing the debit card. Error details: " + ErrorMessage + "(" + response[1] + "). Code:723041");
 
@@ -548,7 +548,7 @@ namespace SY058CCC
                             clearPartialFields();
                             clearPvxData();
                         }
-                        else if (response[0].ToString() == "X")
+                        else if (response[0] == "X")
                         {
                             DisplayMessage("Unable to process (" + response[1] + "). Code:723042" + ErrorMessage);
 
@@ -557,7 +557,7 @@ namespace SY058CCC
                             clearPartialFields();
                             clearPvxData();
                         }
-                        else if (response[0].ToString() == "A")
+                        else if (response[0] == "A")
                         {
                             txtReturnCode.Text = response[1];
                             txtApproveAmount.Text = string.Format("{0:C}", amount);
@@ -893,7 +893,7 @@ namespace SY058CCC
                         // "1234567890123456=2704".
                         if (trackdata.Length == 2)
                         {
-                            string dataTrack = trackdata[1].ToString();
+                            string dataTrack = trackdata[1];
                             dataTrack = dataTrack.TrimEnd('?');
                             // The PIN block is EncryptedPIN followed directly by
                             // AdditionalSecurityInformation, with no separator.

@@ -553,7 +553,7 @@ namespace SY058CCC
                                                                            strMerchantKey,
                                                                            strAmount,
                                                                            strCashBackAmount,
-                                                                           trackdata[1].ToString(),
+                                                                           trackdata[1],
                                                                            strTax,
                                                                             OposPinPad.EncryptedPIN);
 
@@ -664,11 +664,11 @@ namespace SY058CCC
                 DataLogicLayer lyrCodeException = new DataLogicLayer();
                 this.ErrorMessage = lyrCodeException.ResponseErrorMessage(arrServiceRes[1]);
 
-                if (arrServiceRes[0].ToString().ToUpper() == "E")
+                if (arrServiceRes[0].ToUpper() == "E")
                     this.declinedResponse(arrServiceRes[1]);
-                else if (arrServiceRes[0].ToString() == "X")
+                else if (arrServiceRes[0] == "X")
                     this.declinedResponse(arrServiceRes[1]);
-                else if (arrServiceRes[0].ToString() == "A")
+                else if (arrServiceRes[0] == "A")
                     this.approvalResponse(arrServiceRes[1], this.ExpireDate, track[0].Substring(track[0].IndexOf("%B") + 2));
                 else
                     custom_messagebox.Show(this.ErrorMessage, arrServiceRes[1]);
@@ -833,11 +833,11 @@ namespace SY058CCC
                             // "E" is matched in any case, but "X" and "A" only in upper case. Any
                             // other indicator falls through to the custom message box with the
                             // code.
-                            if (arrServiceRes[0].ToString().ToUpper() == "E")
+                            if (arrServiceRes[0].ToUpper() == "E")
                                 this.declinedResponse(arrServiceRes[1]);
-                            else if (arrServiceRes[0].ToString() == "X")
+                            else if (arrServiceRes[0] == "X")
                                 this.declinedResponse(arrServiceRes[1]);
-                            else if (arrServiceRes[0].ToString() == "A")
+                            else if (arrServiceRes[0] == "A")
                                 this.approvalResponsePinPad(arrServiceRes[1]);
                             else
                             {
@@ -891,11 +891,11 @@ namespace SY058CCC
                         this.ErrorMessage = lyrCodeException.ResponseErrorMessage(arrServiceRes[1]);
 
 
-                        if (arrServiceRes[0].ToString().ToUpper() == "E")
+                        if (arrServiceRes[0].ToUpper() == "E")
                             this.declinedResponse(arrServiceRes[1]);
-                        else if (arrServiceRes[0].ToString() == "X")
+                        else if (arrServiceRes[0] == "X")
                             this.declinedResponse(arrServiceRes[1]);
-                        else if (arrServiceRes[0].ToString() == "A")
+                        else if (arrServiceRes[0] == "A")
                             this.approvalResponsePinPad(arrServiceRes[1]);
                         else
                         {
