@@ -146,7 +146,6 @@ namespace SY058CCC
                                     // the host type equals the lookup result exactly.
                                     if (strCreditCardType == "NOT ASSIGNED" && cardType != "" || strCreditCardType == cardType)
                                     {
-                                        string firstTwoDigits = txtCardNumber.Text.Substring(0, 2);
                                         if (validateForm())
                                         {
                                             // For typed cards this usually yields a one-element
@@ -161,8 +160,7 @@ namespace SY058CCC
                                             frmAuth.TimeOut = iTimeOut;
                                             frmAuth.START_WORK();
                                             frmAuth.ShowDialog();
-                                            string[] response = new string[] { };
-                                            response = arrRetVal;
+                                            string[] response = arrRetVal;
 
                                             string connectionOne = "The remote name could not be resolved: 'www.sagepayments.net'";
                                             string connectionTwo = "Unable to connect to the remote server";
@@ -325,8 +323,7 @@ namespace SY058CCC
                                         frmAuth.TimeOut = iTimeOut;
                                         frmAuth.START_WORK();
                                         frmAuth.ShowDialog();
-                                        string[] response = new string[] { };
-                                        response = arrRetVal;
+                                        string[] response = arrRetVal;
                                         string connectionOne = "The remote name could not be resolved: 'www.sagepayments.net'";
                                         string connectionTwo = "Unable to connect to the remote server";
                                         // A gateway reply that fails XML parsing comes back as
@@ -1981,7 +1978,6 @@ namespace SY058CCC
             if (optCredit.Checked)
             {
                 string cc = txtCardNumber.Text;
-                string t_dataTmp = t_data.EndsWith("\r") ? t_data.Remove(t_data.IndexOf("\r")) : t_data;
 
                 string firstTwoChars = cc.Substring(0, 2);
                 if (firstTwoChars == "%B")
@@ -1989,7 +1985,6 @@ namespace SY058CCC
                     string[] cardSwipe = cc.Split('^');
                     if (cardSwipe.Length == 3)
                     {
-                        string checkCard = cardSwipe[0].Substring(2);
                         isSwipeRes = true;
                     }
                 }
