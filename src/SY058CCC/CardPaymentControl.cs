@@ -474,7 +474,7 @@ namespace SY058CCC
         {
             // Any nonzero extended result code is reported as an encryption key problem. Other
             // errors are not reported.
-            if (ResultCodeExtended != 0 || ResultCodeExtended != 0)
+            if (ResultCodeExtended != 0)
             {
                 DisplayMessage("An encryption key is corrupted or missing. Code:723036");
             }
