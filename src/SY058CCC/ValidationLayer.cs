@@ -32,8 +32,7 @@ namespace SY058CCC
                     {
                         if (regex_ex.IsMatch(dataString))
                         {
-                            DateTime dtval = new DateTime();  // Initializes to earliest date/time 
-                            dtval = DateTime.Today;  //dtval now contains the Date and Time set to today's date.
+                            DateTime dtval = DateTime.Today;  //dtval now contains the Date and Time set to today's date.
 
                             int inputMonth = Convert.ToInt32(dataString.Substring(0, 2));
                             int inputYear = Convert.ToInt32(dataString.Substring(3, 2));
