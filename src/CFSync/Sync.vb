@@ -171,7 +171,7 @@ Class Sync
         Dim strDefColumns As String
         Dim intStartChr As Integer
         Dim intStopChr As Integer
-        Dim intPrimaryKeyFound As Boolean
+        Dim blnPrimaryKeyFound As Boolean
         Dim stcCmd As SqlCeCommand = Nothing
 
         strException = Nothing
@@ -193,7 +193,7 @@ Class Sync
             strColType = Nothing
             strFieldSize = Nothing
             strDefColumns = Nothing
-            intPrimaryKeyFound = False
+            blnPrimaryKeyFound = False
             For Each strCol In arrColumns
                 If strCol.Trim <> "" Then
                     strColName = Mid(strCol, InStr(strCol, ":") + Len(":"))
@@ -229,8 +229,8 @@ Class Sync
                                 Exit Sub
                             End If
 
-                            If intPrimaryKeyFound = False Then
-                                intPrimaryKeyFound = True
+                            If blnPrimaryKeyFound = False Then
+                                blnPrimaryKeyFound = True
                                 If strAutoIncr = "1" Then
                                     strPrimaryKey = " IDENTITY(0, 1) PRIMARY KEY"
                                 Else

@@ -87,14 +87,14 @@ Partial Public Class SyncForm
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
-        Dim stAboutText As String
+        Dim strAboutText As String
         Dim strSyncVersion As String
 
         strSyncVersion = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
 
-        stAboutText = "© " & Today.Year & " EvriVan" & vbCr _
+        strAboutText = "© " & Today.Year & " EvriVan" & vbCr _
                     & "Version " & strSyncVersion
 
-        MsgBox(stAboutText, MsgBoxStyle.Information, "Compact Framework Sync")
+        MsgBox(strAboutText, MsgBoxStyle.Information, "Compact Framework Sync")
     End Sub
 End Class
