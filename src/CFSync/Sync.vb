@@ -520,7 +520,7 @@ Class Sync
                             objFieldData = CByte("0")
                         Else
                             strType = Sync.strColDataType(intCount)
-                            Select Case CStr(strType)
+                            Select Case strType
                                 Case "17" 'VbVarType.vbByte
                                     dbtDataType = System.Data.SqlDbType.TinyInt
                                     objFieldData = CByte(Sync.strRecordArr(intCount))
@@ -1192,7 +1192,7 @@ Class Sync
                 Case "DELETETABLE"
                     DeleteTable(arrParameters(0))
                 Case "CLEARMODIFIEDBITS"
-                    strTableName = CStr(arrParameters(0))
+                    strTableName = arrParameters(0)
                     intLimit = CInt(arrParameters(1))
                     intRecordsCleared = CInt(arrParameters(2))
                     ClearModifiedBits(strTableName, intLimit, intRecordsCleared)
@@ -1200,16 +1200,16 @@ Class Sync
                 Case "DELETERECORDS"
                     DeleteRecords(arrParameters(0), arrParameters(1))
                 Case "GETMODIFIEDRECORDS"
-                    strTableName = CStr(arrParameters(0))
+                    strTableName = arrParameters(0)
                     intLimit = CInt(arrParameters(1))
                     GetModifiedRecords(strTableName, intLimit, arrParameters(2))
                     arrParameters(1) = CStr(intLimit)
                 Case "READRECORDS"
                     ReadRecords(arrParameters(0), arrParameters(1), arrParameters(2))
                 Case "WRITERECORDS"
-                    strTableName = CStr(arrParameters(0))
-                    strRecords = CStr(arrParameters(1))
-                    strLastKey = CStr(arrParameters(2))
+                    strTableName = arrParameters(0)
+                    strRecords = arrParameters(1)
+                    strLastKey = arrParameters(2)
                     intLimit = CInt(arrParameters(3))
                     intRecordsWritten = CInt(arrParameters(4))
                     intEOF = CInt(arrParameters(5))
