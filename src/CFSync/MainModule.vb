@@ -118,10 +118,10 @@ Module MainModule
             MakeCall("ht_pdasync.pda_sync", args)
         Catch ex As Pvx_Xml_RPCLib.PvxException
             args(0) = "ENDSYNC"
-            args(1) = CStr(1) + "~,~" + ex.Message
+            args(1) = CStr(SYNC_ABORTED) + PRM_DEL + ex.Message
         Catch ex As Exception
             args(0) = "ENDSYNC"
-            args(1) = CStr(1) + "~,~" + ex.Message
+            args(1) = CStr(SYNC_ABORTED) + PRM_DEL + ex.Message
         End Try
 
         Command = Trim(CStr(args(0)))
