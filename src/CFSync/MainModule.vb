@@ -22,9 +22,6 @@ Module MainModule
     ''' </summary>
     Public Sub CreateLocalSettingsFile()
 
-        Dim strFilename As String
-        strFilename = LOC_SETTINGS_XML_DOC
-
         ' Failures here are ignored, for example when the file does not exist yet.
         Try
             File.Delete(LOC_SETTINGS_XML_DOC)
@@ -35,7 +32,7 @@ Module MainModule
 
         Try
             ' A Nothing encoding makes the writer use UTF-8.
-            xmlWriterLocal = New XmlTextWriter(strFilename, Nothing)
+            xmlWriterLocal = New XmlTextWriter(LOC_SETTINGS_XML_DOC, Nothing)
         Catch ex As Exception
             MsgBox("Settings file could not be created.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
             Exit Sub
