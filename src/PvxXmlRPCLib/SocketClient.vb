@@ -27,9 +27,7 @@ Public Class SocketClient
     Public ReadOnly Property Version() As String _
             Implements IClient.Version
         Get
-            Dim Ver As String = "0.1a"
-
-            Return Ver
+            Return "0.1a"
         End Get
 
     End Property

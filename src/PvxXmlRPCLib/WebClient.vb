@@ -33,9 +33,7 @@ Public Class WebClient
     Public ReadOnly Property Version() As String _
             Implements IClient.Version
         Get
-            Dim Ver As String = "0.1a"
-
-            Return Ver
+            Return "0.1a"
         End Get
 
     End Property

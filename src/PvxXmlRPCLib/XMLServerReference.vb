@@ -71,11 +71,9 @@ Public Class XMLServerReference
 
     Public Overloads Shared Sub MakeCall(ByVal MethodName As String, _
                                              ByVal Arguments() As Object)
-        Dim Server As IClient
-        Server = GetServer()
         ' Arguments is passed ByVal, but the array is a reference, so results the client writes
         ' into its elements reach the caller.
-        Server.MakeCall(MethodName, Arguments)
+        GetServer().MakeCall(MethodName, Arguments)
     End Sub
 
     Public Overloads Shared Sub ResetClient(ByVal Type As String)
