@@ -239,7 +239,6 @@ Public Class SocketClient
 
             'reads XMLServer
             Dim xmlServerSettings As XmlDocument = New XmlDocument
-            Dim xmlSettingValues As XmlDocument = New XmlDocument
             Dim ServerAddress As XmlNodeList
             Dim ServerPort As XmlNodeList
 

@@ -88,7 +88,6 @@ Public Class WebClient
 
             'reads XMLServer
             Dim xmlServerSettings As XmlDocument = New XmlDocument
-            Dim xmlSettingValues As XmlDocument = New XmlDocument
             Dim ServerAddress As XmlNodeList
             Dim ServerPort As XmlNodeList
 

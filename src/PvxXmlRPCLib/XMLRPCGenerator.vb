@@ -206,7 +206,6 @@ Public Class XMLRPCGenerator
     Public Sub GetResults(ByRef xmlResults As String, ByRef results() As Object) Implements IXMLGenerator.GetResults
         Dim i As Integer
         Dim params As XmlNodeList
-        Dim resultString As String
         Dim paramNode As XmlNode
 
         Dim reader As New XmlDocument()
@@ -226,8 +225,6 @@ Public Class XMLRPCGenerator
 
             'For each value in results
             For i = 0 To results.Length - 1
-
-                resultString = params.Item(i).InnerText
 
                 'set by reference the value of each items in the passed in parameter
                 results(i) = GetValue(params.Item(i))
