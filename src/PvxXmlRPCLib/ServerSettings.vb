@@ -79,7 +79,7 @@ Public Class ServerSettings
                 ' MAX_PORT_NUM is exclusive, so 1 to 65535 pass. MaxLength 5 keeps the text within
                 ' Integer range.
                 If nTemp <= 0 Or nTemp >= MAX_PORT_NUM Then
-                    MsgBox("Port Number must be greater than 0 and less than " & CInt(MAX_PORT_NUM), MsgBoxStyle.Critical)
+                    MsgBox("Port Number must be greater than 0 and less than " & MAX_PORT_NUM, MsgBoxStyle.Critical)
                     ' Clearing the text raises TextChanged again, and the empty-text check above
                     ' skips it.
                     tbxServerPort.Text = ""

@@ -277,7 +277,7 @@ Public Class XMLRPCGenerator
             AddParam(BOOLEAN_TAG, (CInt(CBool(param)) * -1).ToString(), valueNode)
 
         ElseIf TypeOf param Is String Then
-            AddParam(STRING_TAG, CStr(param).ToString(), valueNode)
+            AddParam(STRING_TAG, CStr(param), valueNode)
 
         ElseIf TypeOf param Is Double Then
             AddParam(DOUBLE_TAG, CDbl(param).ToString(CultureInfo.InvariantCulture), valueNode)
