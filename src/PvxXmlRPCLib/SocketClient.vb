@@ -40,8 +40,7 @@ Public Class SocketClient
     End Property
 
     Public Sub DisplaySettings() Implements IClient.DisplaySettings
-        ' Style 16 is MsgBoxStyle.Critical.
-        MsgBox("Settings for sockets are set automatically.", 16)
+        MsgBox("Settings for sockets are set automatically.", MsgBoxStyle.Critical)
     End Sub
 
     Public Property Generator() As IXMLGenerator _
@@ -149,7 +148,7 @@ Public Class SocketClient
             ' On a wrong reply the method returns without an exception, sending nothing and
             ' leaving arguments unchanged.
             If Not ReturnValue = "OK" Then
-                MsgBox("Could not start communication with desktop PC.", 16)
+                MsgBox("Could not start communication with desktop PC.", MsgBoxStyle.Critical)
                 Exit Sub
             End If
         End If
