@@ -74,11 +74,11 @@ Public Class ServerSettings
         ' Port number must be a number. If not a number display an error message.
         If tbxServerPort.Text <> "" Then
             Try
-                Dim nTemp As Integer
-                nTemp = CInt(tbxServerPort.Text)
+                Dim nPort As Integer
+                nPort = CInt(tbxServerPort.Text)
                 ' MAX_PORT_NUM is exclusive, so 1 to 65535 pass. MaxLength 5 keeps the text within
                 ' Integer range.
-                If nTemp <= 0 Or nTemp >= MAX_PORT_NUM Then
+                If nPort <= 0 Or nPort >= MAX_PORT_NUM Then
                     MsgBox("Port Number must be greater than 0 and less than " & MAX_PORT_NUM, MsgBoxStyle.Critical)
                     ' Clearing the text raises TextChanged again, and the empty-text check above
                     ' skips it.
