@@ -13,7 +13,7 @@ Public Class IM_Item
     AddHandler Relations.CollectionChanged, schemaChangedHandler
   End Sub
 
-  Public ReadOnly Property b() As IM_ItemDataTable
+  Public ReadOnly Property IM_Item() As IM_ItemDataTable
     Get
       Return tableIM_Item
     End Get

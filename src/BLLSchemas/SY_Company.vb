@@ -24,7 +24,7 @@ Public Class SY_Company
     ''' <summary>
     ''' Returns the single company table, or Nothing after that table has been removed from Tables.
     ''' </summary>
-    Public ReadOnly Property l() As SY_CompanyDataTable
+    Public ReadOnly Property SY_Company() As SY_CompanyDataTable
         Get
             Return Me.tableSY_Company
         End Get
