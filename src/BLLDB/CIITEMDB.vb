@@ -20,7 +20,7 @@ Public Class CIITEMDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
-            SEP = If(Value = "", general.SEP_EMPTY, general.SEP_HYPHEN)
+            SEP = If(Value = "", general.SEP_EMPTY, general.SEP_UNDERSCORE)
         End Set
     End Property
 
@@ -37,7 +37,7 @@ Public Class CIITEMDB
         If _COMPANY = "" Then
             SEP = general.SEP_EMPTY
         Else
-            SEP = general.SEP_HYPHEN
+            SEP = general.SEP_UNDERSCORE
         End If
 
     End Sub

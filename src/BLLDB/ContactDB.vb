@@ -44,7 +44,7 @@ Public Class ContactDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
-            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
+            SEP = If(Value = "", SEP_EMPTY, SEP_UNDERSCORE)
         End Set
     End Property
     Private _COMPANY As String
@@ -59,7 +59,7 @@ Public Class ContactDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
     End Sub
     Private SEP As String = ""

@@ -17,7 +17,7 @@ Public Class CustomerDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
-            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
+            SEP = If(Value = "", SEP_EMPTY, SEP_UNDERSCORE)
         End Set
     End Property
 
@@ -28,7 +28,7 @@ Public Class CustomerDB
 
     ''' <summary>
     ''' Table names are built as company, then SEP, then table. An empty company gives the bare
-    ''' table name, otherwise SEP_HYPHEN sits between them. The connection is kept, never opened or
+    ''' table name, otherwise SEP_UNDERSCORE sits between them. The connection is kept, never opened or
     ''' closed here. ExecuteReader needs it open; Fill opens and closes it itself when it is closed.
     ''' </summary>
     Public Sub New(ByRef myCon As SqlCeConnection, ByVal COMPANY As String)
@@ -37,7 +37,7 @@ Public Class CustomerDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
     End Sub
 

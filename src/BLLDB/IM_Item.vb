@@ -32,7 +32,7 @@ Public Class IM0OptionsDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
         IM_Options = GetIMOPtions()
     End Sub
@@ -99,7 +99,7 @@ Public Class IMItemDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
-            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
+            SEP = If(Value = "", SEP_EMPTY, SEP_UNDERSCORE)
         End Set
     End Property
 
@@ -109,7 +109,7 @@ Public Class IMItemDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
     End Sub
 

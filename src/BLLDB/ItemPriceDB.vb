@@ -29,7 +29,7 @@ Public Class ItemPriceDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
     End Sub
 
@@ -42,7 +42,7 @@ Public Class ItemPriceDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
-            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
+            SEP = If(Value = "", SEP_EMPTY, SEP_UNDERSCORE)
         End Set
     End Property
 #End Region

@@ -16,7 +16,7 @@ Public Class MemoDB
         End Get
         Set(ByVal Value As String)
             _COMPANY = Value
-            SEP = If(Value = "", SEP_EMPTY, SEP_HYPHEN)
+            SEP = If(Value = "", SEP_EMPTY, SEP_UNDERSCORE)
         End Set
     End Property
 
@@ -27,7 +27,7 @@ Public Class MemoDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
     End Sub
 

@@ -27,7 +27,7 @@ Public Class OrderListDB
         End Get
         Set(ByVal myValue As String)
             _COMPANY = myValue
-            SEP = If(myValue = "", SEP_EMPTY, SEP_HYPHEN)
+            SEP = If(myValue = "", SEP_EMPTY, SEP_UNDERSCORE)
         End Set
     End Property
 
@@ -43,7 +43,7 @@ Public Class OrderListDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
 
     End Sub

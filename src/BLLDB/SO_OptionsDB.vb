@@ -18,7 +18,7 @@ Public Class SO_OptionsDB
         If _COMPANY = "" Then
             SEP = SEP_EMPTY
         Else
-            SEP = SEP_HYPHEN
+            SEP = SEP_UNDERSCORE
         End If
         SO_Options = GetSOOptions()
     End Sub

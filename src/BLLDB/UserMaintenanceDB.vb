@@ -40,7 +40,7 @@ Public Class UserMaintenanceDB
         If _COMPANY = "" Then
             SEP = general.SEP_EMPTY
         Else
-            SEP = general.SEP_HYPHEN
+            SEP = general.SEP_UNDERSCORE
         End If
         ' Any of these three loads can throw an ApplicationException, which makes the
         ' constructor fail. No partially loaded instance is ever returned.

@@ -50,7 +50,7 @@ Public Module general
     Public Const TBL_POFIX As String = "_HTMS"
 
     Public SEP_EMPTY As String = ""
-    Public SEP_HYPHEN As String = "_"
+    Public SEP_UNDERSCORE As String = "_"
     ''' <summary>
     ''' Adds chr one copy at a time until the length reaches at least the target, so a longer string
     ''' comes back unchanged. Padding "7" to 3 with "0" on the left gives "007".

@@ -50,7 +50,7 @@ Module Main
     ''' This is evaluated once when the module starts, while COMPANY is still empty. Later changes
     ''' to COMPANY do not update it.
     ''' </summary>
-    Public SEP As String = IIf(COMPANY = "", BLLDB.BLLDB.general.SEP_EMPTY, BLLDB.BLLDB.general.SEP_HYPHEN)
+    Public SEP As String = IIf(COMPANY = "", BLLDB.BLLDB.general.SEP_EMPTY, BLLDB.BLLDB.general.SEP_UNDERSCORE)
 
     Public NewCompanyEntered As Boolean = False
 
