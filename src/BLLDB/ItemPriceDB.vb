@@ -84,11 +84,11 @@ Public Class ItemPriceDB
                     ' conversion factor. Types "5" and "3" return the standard unit price
                     ' without scaling by uocf, and any other type returns 0. FoundType is only
                     ' assigned on the type "1" path.
-                    Case "1"
+                    Case INVENTORY_ITEM
                         result = RegularItemPrice(tmpCIITEM, div, cust, pl, uocf, qty, theDate, options, FoundType)
-                    Case "5"
+                    Case MISC_ITEM
                         result = tmpCIITEM.StandardUnitPrice
-                    Case "3"
+                    Case CHARGE
                         result = tmpCIITEM.StandardUnitPrice
                 End Select
 

@@ -73,8 +73,8 @@ Public Class OrderLinesDB
                 End If
 
                 Select Case .ItemType
-                    Case "1"
-                        If .ItemType <> "1" Then
+                    Case INVENTORY_ITEM
+                        If .ItemType <> INVENTORY_ITEM Then
                             err = New general.Err
                             err.ErrField = "ItemType"
                             err.ErrMsg = "not an inventory item."
@@ -113,8 +113,8 @@ Public Class OrderLinesDB
                             general.errs.Add(err, "WarehouseCode")
                         End If
 
-                    Case "5"
-                        If .ItemType <> "5" Then
+                    Case MISC_ITEM
+                        If .ItemType <> MISC_ITEM Then
                             err = New general.Err
                             err.ErrField = "ItemType"
                             err.ErrMsg = "not an misc item"
@@ -136,8 +136,8 @@ Public Class OrderLinesDB
                         End If
 
 
-                    Case "4"
-                        If .ItemType <> "4" Then
+                    Case COMMENT
+                        If .ItemType <> COMMENT Then
                             err = New general.Err
                             err.ErrField = "ItemType"
                             err.ErrMsg = "not a comment item"
@@ -156,8 +156,8 @@ Public Class OrderLinesDB
                             general.errs.Add(err, "CommentText")
                         End If
 
-                    Case "3"
-                        If .ItemType <> "3" Then
+                    Case CHARGE
+                        If .ItemType <> CHARGE Then
                             err = New general.Err
                             err.ErrField = "ItemType"
                             err.ErrMsg = "not a charge item"
@@ -257,7 +257,7 @@ Public Class OrderLinesDB
 
         Try
 
-            If Item.ItemType = "5" Then
+            If Item.ItemType = MISC_ITEM Then
 
                 iDB = New CIITEMDB(_con, Company)
                 iRow = iDB.GetItem(ItemNo)
@@ -266,7 +266,7 @@ Public Class OrderLinesDB
                 resetLineDetail(Item)
                 With Item
                     .ItemCode = ItemNo
-                    .ItemType = "5"
+                    .ItemType = MISC_ITEM
                     .ItemCodeDesc = iRow.ItemCodeDesc
                     .UnitPrice = iRow.StandardUnitPrice
                     .UnitOfMeasure = iRow.SalesUnitOfMeasure
@@ -307,14 +307,14 @@ Public Class OrderLinesDB
 
         Try
 
-            If Item.ItemType = "3" Then
+            If Item.ItemType = CHARGE Then
                 iDB = New CIITEMDB(_con, Company)
                 iRow = iDB.GetItem(ItemNo)
 
                 resetLineDetail(Item)
                 With Item
                     .ItemCode = ItemNo
-                    .ItemType = "3"
+                    .ItemType = CHARGE
                     ' For "/M" the description stays empty, as the reset left it; any other
                     ' code takes the item's description.
                     If .ItemCode = "/M" Then
@@ -357,14 +357,14 @@ Public Class OrderLinesDB
 
         Try
 
-            If Item.ItemType = "4" Then
+            If Item.ItemType = COMMENT Then
                 iDB = New CIITEMDB(_con, Company)
                 iRow = iDB.GetItem(ItemNo)
 
                 resetLineDetail(Item)
                 With Item
                     .ItemCode = ItemNo
-                    .ItemType = "4"
+                    .ItemType = COMMENT
                     ' For "/C" the description stays empty, as the reset left it.
                     If .ItemCode = "/C" Then
                     Else
@@ -410,7 +410,7 @@ Public Class OrderLinesDB
             ' The caller must set ItemType to "1" first; any other type, or any failure,
             ' returns False. All lookups run before resetLineDetail, so a failed lookup leaves
             ' Item unchanged, while a failure after the reset leaves it partly cleared.
-            If Item.ItemType = "1" Then
+            If Item.ItemType = INVENTORY_ITEM Then
                 cDB = New CustomerDB(_con, Company)
                 iDB = New CIITEMDB(_con, Company)
                 optDB = New SO_OptionsDB(_con, Company)
@@ -429,7 +429,7 @@ Public Class OrderLinesDB
 
                 With Item
                     .ItemCode = ItemNo
-                    Item.ItemType = "1"
+                    Item.ItemType = INVENTORY_ITEM
                     .ItemCodeDesc = IIf(IsDBNull(iRow.ItemCodeDesc), "", iRow.ItemCodeDesc)
                     .WarehouseCode = ""
                     ' UseDefaultItemWhse takes the item's own warehouse; otherwise every line
@@ -617,7 +617,7 @@ Public Class OrderLinesDB
 
 
                 Select Case .ItemType
-                    Case "1"
+                    Case INVENTORY_ITEM
                         ' The key value joins SalesOrderNo and LineSeqNo to match the temp
                         ' table's primary key, so each order and line can be inserted only
                         ' once per table. Quotes are doubled in every text value. Numbers are
@@ -627,18 +627,18 @@ Public Class OrderLinesDB
                             " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & _
                             LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.WarehouseCode) & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.UnitOfMeasure) & "', '" & Replace(.Discount, "'", "''") & "', '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.PriceLevel) & "', " & Str(.QuantityOrdered) & "," & Str(.UnitPrice) & "," & Str(.ExtensionAmt) & "," & Str(.UMConvFactor) & "," & Str(.LineDiscountPercent) & "," & IIf(.Modified, 1, 0) & " )"
 
-                    Case "5"
+                    Case MISC_ITEM
 
 
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " (AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, ItemCodeDesc, QuantityOrdered, UnitPrice, Discount, ExtensionAmt, Modified)" & _
                             " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & _
                             LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "', " & Str(.QuantityOrdered) & "," & Str(.UnitPrice) & ", '" & Replace(.Discount, "'", "''") & "', " & Str(.ExtensionAmt) & ", " & IIf(.Modified, 1, 0) & " )"
-                    Case "4"
+                    Case COMMENT
 
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " (AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, CommentText, Modified)" & _
                             " values ('" & Replace(.SalesOrderNo & .LineSeqNo, "'", "''") & "','" & Replace(.SalesOrderNo, "'", "''") & "','" & Replace(.LineSeqNo, "'", "''") & "','" & .ItemType & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "','" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.CommentText) & "'," & IIf(.Modified, 1, 0) & " )"
 
-                    Case "3"
+                    Case CHARGE
 
 
                         sSQL = sSQL & " Insert into " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " (AAAAAAAAAA, SalesOrderNo, LineSeqNo, ItemType, ItemCode, ItemCodeDesc, Discount, ExtensionAmt, Modified)" & _
@@ -673,7 +673,7 @@ Public Class OrderLinesDB
 
             With lineDetail
                 Select Case .ItemType
-                    Case "1"
+                    Case INVENTORY_ITEM
                         sSQL = sSQL & " Update " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " set ItemCode = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "'," & _
                                     " ItemType = '" & .ItemType & "'," & _
                                     " ItemCodeDesc = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCodeDesc) & "'," & _
@@ -689,7 +689,7 @@ Public Class OrderLinesDB
                            " Modified =1" & _
                            " where SalesOrderNo= '" & Replace(.SalesOrderNo, "'", "''") & "' and LineSeqNo= '" & Replace(.LineSeqNo, "'", "''") & "'"
 
-                    Case "5"
+                    Case MISC_ITEM
 
                         sSQL = sSQL & " Update " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " set ItemCode = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "'," & _
                                     " ItemType = '" & .ItemType & "'," & _
@@ -701,7 +701,7 @@ Public Class OrderLinesDB
                            " Modified =1" & _
                            " where SalesOrderNo= '" & Replace(.SalesOrderNo, "'", "''") & "' and LineSeqNo= '" & Replace(.LineSeqNo, "'", "''") & "'"
 
-                    Case "4"
+                    Case COMMENT
 
                         sSQL = sSQL & " Update " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " set ItemCode = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "'," & _
                                     " ItemType = '" & .ItemType & "'," & _
@@ -711,7 +711,7 @@ Public Class OrderLinesDB
 
                     ' Charge updates write QuantityOrdered, which the charge insert leaves at
                     ' the table default.
-                    Case "3"
+                    Case CHARGE
 
                         sSQL = sSQL & " Update " & _COMPANY & SEP & IIf(Not TempTBL, TBL_SODETAIL, TBL_TEMPSODETAIL) & " set ItemCode = '" & LibraryMaster.GenericFunctions.ConvertSingleQuote(.ItemCode) & "'," & _
                                     " ItemType = '" & .ItemType & "'," & _

@@ -43,7 +43,7 @@ Public Module general
     End Enum
 
     Public errs As New Collection
-    Public Const INVENTOTRY_ITEM As String = "1"
+    Public Const INVENTORY_ITEM As String = "1"
     Public Const COMMENT As String = "4"
     Public Const MISC_ITEM As String = "5"
     Public Const CHARGE As String = "3"
