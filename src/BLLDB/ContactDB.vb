@@ -260,11 +260,11 @@ Public Class ContactDB
             ' E-mail is checked only when present. The message from ValidateEmailAddress becomes
             ' the error text.
             If .EmailAddress.Length > 0 Then
-                Dim tmp As String = ""
-                If ValidateEmailAddress(.EmailAddress, tmp) = False Then
+                Dim errMsg As String = ""
+                If ValidateEmailAddress(.EmailAddress, errMsg) = False Then
                     errItem = New Err
                     errItem.ErrField = "EmailAddress"
-                    errItem.ErrMsg = tmp
+                    errItem.ErrMsg = errMsg
                     errs.Add(errItem, "EmailAddress")
                 End If
             End If

@@ -640,7 +640,7 @@ Public Class CustomerDB
     'Feb 23',09 blank out contact if contact code id not existed
     Public Function ClearContact(ByVal div As String, ByVal CustomerNo As String, ByVal PrimaryContact As String)
         Dim sqlstring As String = Nothing
-        Dim has_rows_deleted As Boolean = False
+        Dim has_rows_updated As Boolean = False
 
         Try
 
@@ -650,8 +650,8 @@ Public Class CustomerDB
             " and CustomerNo= '" & ConvertSingleQuote(CustomerNo) & "' and ContactCode='" & _
              ConvertSingleQuote(PrimaryContact) & "'"
 
-            has_rows_deleted = (SqlHelper.ExecuteNonQuery(_con, CommandType.Text, sqlstring) <> 0)
-            ClearContact = has_rows_deleted
+            has_rows_updated = (SqlHelper.ExecuteNonQuery(_con, CommandType.Text, sqlstring) <> 0)
+            ClearContact = has_rows_updated
         Catch ex As Exception
             ClearContact = False
         End Try

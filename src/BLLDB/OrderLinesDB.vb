@@ -792,13 +792,13 @@ Public Class OrderLinesDB
 
         Dim sSql As String
         Dim ret As Boolean = False
-        Dim b As Boolean = True
+        Dim bTmpTable As Boolean = True
 
         Try
 
             With lineDetail
-                deleteRow(lineDetail, b)
-                sSql = InsertSQL(lineDetail, b)
+                deleteRow(lineDetail, bTmpTable)
+                sSql = InsertSQL(lineDetail, bTmpTable)
                 ret = SqlHelper.ExecuteNonQuery(_con, CommandType.Text, sSql)
             End With
 

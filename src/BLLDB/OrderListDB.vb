@@ -730,7 +730,7 @@ Public Class OrderListDB
         Dim orderNo As String = ""
         Dim sql As String = ""
         Dim cmd As SqlCeCommand = Nothing
-        Dim cnt As String = ""
+        Dim newValue As String = ""
 
         Try
 
@@ -741,12 +741,12 @@ Public Class OrderListDB
 
             dRow = cmd.ExecuteReader()
             dRow.Read()
-            Dim bExists As Integer = dRow(0)
+            Dim orderCount As Integer = dRow(0)
             dRow.Close()
 
             ' The count check comes first because max() over an empty table returns NULL, which
             ' CInt cannot convert.
-            If bExists > 0 Then
+            If orderCount > 0 Then
 
                 ' max() compares strings, which matches numeric order only while every number is a
                 ' zero-padded 7-character string, as IsValid and Pad enforce.
@@ -760,9 +760,9 @@ Public Class OrderListDB
 
                 ' CInt throws if the highest number is not numeric. The outer Catch reports that
                 ' as "Next salesOrderNo not available."
-                cnt = CInt(dRow(0)) + 1
+                newValue = CInt(dRow(0)) + 1
                 dRow.Close()
-                orderNo = Pad(cnt, 7, PadLocation.ePadLeft, "0")
+                orderNo = Pad(newValue, 7, PadLocation.ePadLeft, "0")
 
             Else
                 ' An empty header table starts numbering at 0, not 1.
