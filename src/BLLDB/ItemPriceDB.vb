@@ -554,10 +554,7 @@ Public Class ItemPriceDB
             ds.EnforceConstraints = False
             da.Fill(ds, ds.Tables(0).TableName)
 
-            Dim dr As IM_Price.IMBPriceCodeDatasetRow
-            dr = ds.Tables(0).Rows.Add()
-
-            newIMPrice = dr
+            newIMPrice = ds.Tables(0).Rows.Add()
         Catch e As Exception
             Throw New Exception("Error in creating a new IM price.")
         End Try

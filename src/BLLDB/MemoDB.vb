@@ -103,7 +103,6 @@ Public Class MemoDB
 
         Dim _AR_CustomerMemoDataSet As New AR_CustomerMemo
         Dim _da As New SqlServerCe.SqlCeDataAdapter
-        Dim _CustomerMemoRow As AR_CustomerMemoDataSetRow
 
         Dim _cmd As New SqlServerCe.SqlCeCommand
         With _cmd
@@ -118,9 +117,7 @@ Public Class MemoDB
             _AR_CustomerMemoDataSet.EnforceConstraints = False
             _da.Fill(_AR_CustomerMemoDataSet, _AR_CustomerMemoDataSet.Tables(0).TableName)
 
-            _CustomerMemoRow = _AR_CustomerMemoDataSet.Tables(0).Rows.Add()
-
-            newMemo = _CustomerMemoRow
+            newMemo = _AR_CustomerMemoDataSet.Tables(0).Rows.Add()
 
         Catch ex As Exception
             Throw New Exception("Error in creating a new memo")

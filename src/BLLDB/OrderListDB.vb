@@ -51,15 +51,12 @@ Public Class OrderListDB
     Public Function IsValid(ByVal theHeader As SO_SalesOrderHeader.SO_SalesOrderHeaderRow) As Boolean
 
         Dim err As Err
-        Dim header As SO_SalesOrderHeader.SO_SalesOrderHeaderRow
 
         ' errs is cleared on every call, so it only holds the errors of the latest header checked.
         ' Each field is added under its own key at most once per call.
         errs.Clear()
 
-        header = theHeader
-
-        With header
+        With theHeader
 
             ' Order numbers must be exactly 7 characters, matching the nvarchar(7) columns and the
             ' padding in nextSalesOrderNo.
@@ -443,13 +440,9 @@ Public Class OrderListDB
         ' The affected-row count is stored as Boolean, so any nonzero count returns True.
         Dim nRowsAffected As Boolean = 0
         Dim bTmpTable As Boolean = True
-        Dim myOrderHeaderRec As SO_SalesOrderHeader.SO_SalesOrderHeaderRow
 
 
         Try
-
-
-            myOrderHeaderRec = theHeader
 
             ' The old temp row is removed first because AAAAAAA is the temp table's primary key
             ' and InsertSQL fills it with SalesOrderNo. Its result is ignored because the order
@@ -458,7 +451,6 @@ Public Class OrderListDB
             sql = InsertSQL(theHeader, bTmpTable)
 
             nRowsAffected = SqlHelper.ExecuteNonQuery(_con, CommandType.Text, sql)
-            myOrderHeaderRec = Nothing
 
             Return nRowsAffected
 

@@ -150,7 +150,7 @@ Public Module general
         Dim strSQL As String
         strSQL = "SELECT TABLE_NAME FROM information_schema.tables WHERE TABLE_NAME = @tableName"
         Dim cmdCE As New SqlCeCommand(strSQL, connCE)
-        cmdCE.Parameters.AddWithValue("@tableName", CStr(pTableName))
+        cmdCE.Parameters.AddWithValue("@tableName", pTableName)
         Dim rt As SqlCeDataReader
         Try
             rt = cmdCE.ExecuteReader
