@@ -822,7 +822,7 @@ Public Class frmCustomerView
             InitCustomerLookup()
             frmCstLookup.Show()
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "Error")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
@@ -868,7 +868,7 @@ Public Class frmCustomerView
             GUI.showOrderEntry(orderListRow)
             GUI.closeCustomer()
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "Error")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         Finally
             orderListDB = Nothing
             orderListRow = Nothing
@@ -896,7 +896,7 @@ Public Class frmCustomerView
                 If CType(Customer, DataRow).RowState <> DataRowState.Added Then CType(Customer, DataRow).RejectChanges()
             End If
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "Error")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
             Try
                 CType(Customer, DataRow).RejectChanges()
             Catch exp As Exception

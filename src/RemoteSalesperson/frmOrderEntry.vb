@@ -186,7 +186,7 @@ Public Class frmOrderEntry
         Try
             If Not CustomerChosen() Then Exit Sub
             If Not _OrderListDB.IsValid(_header) Then
-                MsgBox(BLLDB.BLLDB.general.ErrMsg, 64, "Invalid fields")
+                MsgBox(BLLDB.BLLDB.general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
                 Exit Sub
             End If
             If _OrderListDB.save(_header) Then
@@ -252,7 +252,7 @@ Public Class frmOrderEntry
                 .Show()
             End With
         Catch ex As Exception
-            MsgBox(ex.Message, 16, "Error")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 

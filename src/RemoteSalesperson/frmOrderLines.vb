@@ -856,7 +856,7 @@ Public Class frmOrderLines
     End Function
 #End Region
     ''' <summary>
-    ''' Builds one "Field: message" line per error. Style 64 is the information icon.
+    ''' Builds one "Field: message" line per error, shown with the information icon.
     ''' </summary>
     Private Sub PrintErrMsg()
         Dim ErrMsg As BLLDB.BLLDB.general.Err
@@ -864,7 +864,7 @@ Public Class frmOrderLines
         For Each ErrMsg In errs
             MsgToShow &= ErrMsg.ErrField & ": " & ErrMsg.ErrMsg & Chr(10)
         Next
-        MsgBox(MsgToShow, 64, "Invalid fields")
+        MsgBox(MsgToShow, MsgBoxStyle.Information, "Invalid fields")
 
     End Sub
     ''' <summary>
@@ -921,7 +921,7 @@ Public Class frmOrderLines
                     End If
                 Else
                     'Show validation error messages        
-                    MsgBox(BLLDB.BLLDB.general.ErrMsg, 64, "Invalid fields")
+                    MsgBox(BLLDB.BLLDB.general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
                 End If
             Else
                 PrintErrMsg()
@@ -1179,7 +1179,7 @@ Public Class frmOrderLines
                 End If
             End If
         Catch ex As Exception
-            MsgBox(ex.Message & " In txtItemNo lostfocus", 16, "Error")
+            MsgBox(ex.Message & " In txtItemNo lostfocus", MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
