@@ -46,7 +46,7 @@ Public Class frmContactMaintenance
     Private Sub InitContactLookup()
         With frmContactLookup
 
-            .DbTableName = COMPANY + SEP + "AR_CustomerContact_HTMS"
+            .DbTableName = COMPANY + SEP + TBL_CONTACT
             .DbColumnName1 = "ContactCode"
             .DbColumnName2 = "ContactName"
 

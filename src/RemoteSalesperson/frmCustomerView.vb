@@ -57,7 +57,7 @@ Public Class frmCustomerView
 
     Private Sub InitCustomerLookup()
         With frmCstLookup
-            .DbTableName = COMPANY & SEP & "AR_Customer_HTMS"
+            .DbTableName = COMPANY & SEP & TBL_CUSTOMER
             .DbColumnName1 = "AAAAAAAAA"
 
             ' With division rights the division gets its own column. By-name mode only moves
@@ -837,7 +837,7 @@ Public Class frmCustomerView
             orderListDB = New BLLDB.BLLDB.OrderListDB(dbConnection, COMPANY)
             ' The temporary header table is created on first use. The new order is saved there
             ' before the order entry screen opens.
-            If general.TableExists(COMPANY & SEP & "tmpSO_SalesOrderHeader_HTMS", dbConnection) = False Then
+            If general.TableExists(COMPANY & SEP & OrderListDB.TBL_TEMPSOHEADER, dbConnection) = False Then
                 orderListDB.createTempSOHeaderTable()
             End If
             orderListRow = orderListDB.NewSalesOrder(Customer, newOrder)
@@ -1057,7 +1057,7 @@ Public Class frmCustomerView
 
     Private Sub initContactLookup()
         With frmContactLookup
-            .DbTableName = COMPANY & SEP & "AR_CustomerContact_HTMS"
+            .DbTableName = COMPANY & SEP & TBL_CONTACT
             .DbColumnName1 = "ContactCode"
             .DbColumnName2 = "ContactName"
             ' Quotes are doubled by ConvertSingleQuote before the keys go into the SQL text. The

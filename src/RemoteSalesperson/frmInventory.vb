@@ -116,7 +116,7 @@ Public Class frmInventory
 
         With frmItemLookup
             ' Lists only the current company's items with ItemType '1'.
-            .DbTableName = COMPANY & SEP & "CI_Item_HTMS"
+            .DbTableName = COMPANY & SEP & TBL_CIITEM
             .DbColumnName1 = "AAAAAAAAAAAAAAA"
 
             ' The flag is read each time the lookup is opened, so toggling the menu takes effect

@@ -214,7 +214,7 @@ Public Class frmMemo
 
 
             With frmMemoLookup
-                .DbTableName = COMPANY & SEP & "AR_CustomerMemo_HTMS"
+                .DbTableName = COMPANY & SEP & TBL_ARMEMO
                 .DbColumnName1 = "MemoCode"
                 .DbColumnName2 = "MemoDesc"
                 .DbColumnName3 = "MemoDate"

@@ -1251,7 +1251,7 @@ Public Class frmOrderLines
         End If
         With frmItemLookup
             'Set the Database info to be used by Lookup.
-            .DbTableName = COMPANY & SEP & "CI_Item_HTMS"
+            .DbTableName = COMPANY & SEP & TBL_CIITEM
             .DbColumnName1 = "ItemCode"
             .DbColumnName2 = "ItemCodeDesc"
             'Set the TextBox control the Lookup will search to
@@ -1634,7 +1634,7 @@ Public Class frmOrderLines
                 If frmWhseLookup Is Nothing Then frmWhseLookup = New Lookup
                 With frmWhseLookup
                     'Set the Database info to be used by Lookup.
-                    .DbTableName = COMPANY & SEP & "IM_ItemWarehouse_HTMS"
+                    .DbTableName = COMPANY & SEP & TBL_WHSEDETAIL
                     .DbColumnName1 = "WhseCode"
                     .DbColumnName2 = "ItemNumber"
                     'Set the TextBox control the Lookup will search to

@@ -17,7 +17,7 @@ Public Class frmOrderList
     Private Sub btnNewOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewOrder.Click
 
         ' The temp header table is created on demand before the new row is saved into it.
-        If Not BLLDB.BLLDB.general.TableExists(COMPANY + SEP + "tmpSO_SalesOrderHeader_HTMS", dbConnection) Then
+        If Not BLLDB.BLLDB.general.TableExists(COMPANY + SEP + OrderListDB.TBL_TEMPSOHEADER, dbConnection) Then
             OrderDB.createTempSOHeaderTable()
         End If
 
@@ -199,7 +199,7 @@ Public Class frmOrderList
             Dim row As SO_SalesOrderHeader.SO_SalesOrderHeaderRow = existingOrders.Rows(dgOrderList.CurrentRowIndex)
 
             'view the selected order on the view order screen
-            If Not BLLDB.BLLDB.general.TableExists(COMPANY + SEP + "tmpSO_SalesOrderHeader_HTMS", dbConnection) Then
+            If Not BLLDB.BLLDB.general.TableExists(COMPANY + SEP + OrderListDB.TBL_TEMPSOHEADER, dbConnection) Then
                 OrderDB.createTempSOHeaderTable()
             End If
             OrderDB.SaveToTempTable(row)
