@@ -588,7 +588,7 @@ Public Class frmCustomerView
                                     If MsgBox("The customer " & txtCustomerNo.Text & " was not found. Would you like to add this New Customer?", MsgBoxStyle.OkCancel, "Information") = MsgBoxResult.Ok Then
                                         ' Without division rights every new customer goes into
                                         ' division "00".
-                                        addNewCustomer(IIf(UserRightsDB.Division = True, _Division, "00"), _CustomerNo)
+                                        addNewCustomer(IIf(UserRightsDB.Division = True, _Division, DEFAULT_DIVISION), _CustomerNo)
                                         txtCreditAvail.Text = Format(0, "##,##0.00")
                                         loadOrder(Customer.ARDivisionNo, Customer.CustomerNo)
                                     Else

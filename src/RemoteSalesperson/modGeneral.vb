@@ -93,7 +93,7 @@ Module modGeneral
                 ' dash: "01-AB123" gives "01" and "AB123".
                 Customer(1) = Mid(txtCustomer, txtCustomer.IndexOf("-") + 2)
             Else
-                Customer(0) = "00"
+                Customer(0) = DEFAULT_DIVISION
                 Customer(1) = Trim(txtCustomer)
             End If
 
@@ -243,7 +243,7 @@ Module modGeneral
         Else
             ' Without divisions, entry is allowed only if division "00" exists. Text is cut to
             ' seven characters, the limit extractCustomer accepts.
-            If Main.DivisionDB.validateDivision("00") Then
+            If Main.DivisionDB.validateDivision(DEFAULT_DIVISION) Then
                 If Len(txtCustomerNo.Text) > 7 Then
                     txtCustomerNo.Text = Left(txtCustomerNo.Text, 7)
                 End If
