@@ -1215,7 +1215,7 @@ Public Class frmOrderLines
             txtExtension.Text = "0"
             txtExtension.Text = FormatNumber(CDec(txtExtension.Text), 2)
         End If
-        SetMask(8, 2, False, False)
+        SetMask(gintExt, gintExtDecimal, False, False)
         p_TB_LostFocus(txtExtension)
     End Sub
 
@@ -1230,7 +1230,7 @@ Public Class frmOrderLines
                 Else
                     _SOline.ExtensionAmt = CDec(Trim(txtExtension.Text))
                 End If
-                SetMask(8, 2, False, True)
+                SetMask(gintExt, gintExtDecimal, False, True)
                 gVerify_Change(txtExtension)
             End If
         Catch ex As System.Exception
