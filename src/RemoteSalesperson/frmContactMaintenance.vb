@@ -12,10 +12,11 @@ Public Class frmContactMaintenance
     Private frmContactLookup As LibraryMaster.Lookup
 
     ''' <summary>
-    ''' Screen state passed to formStateHandler: 0 nothing loaded, 4 loaded, 1 editing, 8 adding, 2
-    ''' after Accept, 3 after Cancel, 6 after Delete.
+    ''' Screen state passed to formStateHandler: FORM_LOAD while nothing is loaded, RECORD_LOAD
+    ''' once a contact is loaded, then EDIT_ClICKED, ADD_NEW, ACCEPT_CLICKED, CANCEL_CLICKED or
+    ''' DELETE_CLICKED.
     ''' </summary>
-    Private _formState As Integer
+    Private _formState As formState
     ''' <summary>
     ''' Code of the last contact loaded. It is restored on Cancel, when a code is not found, or when
     ''' a new contact is declined.
@@ -66,8 +67,8 @@ Public Class frmContactMaintenance
         End With
     End Sub
     ''' <summary>
-    ''' Fills the form from the stored row, switches to state 4 and records the code as _oldContact.
-    ''' Finally always clears _loading, even if the load fails.
+    ''' Fills the form from the stored row, switches to RECORD_LOAD and records the code as
+    ''' _oldContact. Finally always clears _loading, even if the load fails.
     ''' </summary>
     Private Sub LoadContact(ByVal division As String, ByVal CustomerNo As String, ByVal contactCode As String)
         Try
@@ -94,7 +95,7 @@ Public Class frmContactMaintenance
 
             End With
 
-            _formState = 4
+            _formState = formState.RECORD_LOAD
             formStateHandler(_formState)
             _oldContact = Contact.ContactCode
 
@@ -107,13 +108,13 @@ Public Class frmContactMaintenance
 
     End Sub
     ''' <summary>
-    ''' Sets the buttons and read-only state for a screen state. States 5 and 7, and unknown values,
-    ''' change nothing.
+    ''' Sets the buttons and read-only state for a screen state. OKAY_CLICKED and ORDER_CLICKED,
+    ''' and unknown values, change nothing.
     ''' </summary>
-    Private Sub formStateHandler(ByVal state As Integer)
+    Private Sub formStateHandler(ByVal state As formState)
         Try
             Select Case state
-                Case 0
+                Case formState.FORM_LOAD
 
                     btnAccept.Visible = False
                     btnOK.Visible = True
@@ -126,7 +127,7 @@ Public Class frmContactMaintenance
                     btnDelete.Enabled = False
                     makeReadonly(True)
 
-                Case 2
+                Case formState.ACCEPT_CLICKED
                     btnAccept.Visible = False
                     btnOK.Visible = True
                     btnOK.Enabled = True
@@ -138,7 +139,7 @@ Public Class frmContactMaintenance
                     btnDelete.Enabled = False
                     makeReadonly(True)
 
-                Case 4
+                Case formState.RECORD_LOAD
                     'normal state after loading
                     btnAccept.Visible = False
                     btnAccept.Enabled = False
@@ -162,7 +163,7 @@ Public Class frmContactMaintenance
                     btnDelete.Enabled = False
                     makeReadonly(True)
 
-                Case 1
+                Case formState.EDIT_ClICKED
                     btnAccept.Visible = True
                     btnAccept.Enabled = True
                     btnCancel.Visible = True
@@ -181,7 +182,7 @@ Public Class frmContactMaintenance
                     End If
                     makeReadonly(False)
 
-                Case 3
+                Case formState.CANCEL_CLICKED
                     btnAccept.Visible = False
                     btnCancel.Visible = True
                     btnCancel.Enabled = False
@@ -201,7 +202,7 @@ Public Class frmContactMaintenance
                     makeReadonly(True)
 
                 ' Add mode. Delete stays disabled because the new row is not saved yet.
-                Case 8
+                Case formState.ADD_NEW
                     btnAccept.Visible = True
                     btnAccept.Enabled = True
                     btnOK.Visible = False
@@ -214,8 +215,8 @@ Public Class frmContactMaintenance
                     makeReadonly(False)
 
 
-                Case 5, 7
-                Case 6
+                Case formState.OKAY_CLICKED, formState.ORDER_CLICKED
+                Case formState.DELETE_CLICKED
 
                     btnAccept.Visible = False
                     btnOK.Visible = True
@@ -236,13 +237,13 @@ Public Class frmContactMaintenance
     End Sub
     ''' <summary>
     ''' An empty code means there is nothing to go back to, so the form is cleared and returned to
-    ''' state 0 with no contact.
+    ''' FORM_LOAD with no contact.
     ''' </summary>
     Private Sub LoadPreviousContact(ByVal PreviousContact As String)
         If PreviousContact = "" Then
             Form_Clean()
             Contact = Nothing
-            _formState = 0
+            _formState = formState.FORM_LOAD
             formStateHandler(_formState)
         Else
             LoadContact(customer.ARDivisionNo, customer.CustomerNo, PreviousContact)
@@ -257,7 +258,7 @@ Public Class frmContactMaintenance
     Private Sub txtContactCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtContactCode.GotFocus
         If Not _loading Then
             iplSIP.Enabled = True
-            If _formState = 1 And Not SaveChangeCalled Then
+            If _formState = formState.EDIT_ClICKED And Not SaveChangeCalled Then
                 SaveChangeCalled = True
                 Dim rslt As MsgBoxResult = SaveChangeToContact()
                 SaveChangeCalled = False
@@ -283,7 +284,7 @@ Public Class frmContactMaintenance
                     If ContactDatabase.ExistingContact(customer.ARDivisionNo, customer.CustomerNo, txtContactCode.Text) Then
                         LoadContact(customer.ARDivisionNo, customer.CustomerNo, txtContactCode.Text)
                     Else
-                        If _formState <> 1 Then
+                        If _formState <> formState.EDIT_ClICKED Then
                             If UserRightsDB.AllowAddNewCustomer Then
                                 If MsgBox("The contact " & txtContactCode.Text & " was not found. Would you like to add this new contact?", MsgBoxStyle.OkCancel, "Information") = MsgBoxResult.Ok Then
                                     addNewContact(newContact)
@@ -417,7 +418,7 @@ Public Class frmContactMaintenance
         End With
         'make sure this is unchecked
         chkPrimary.Checked = False
-        _formState = 8
+        _formState = formState.ADD_NEW
         formStateHandler(_formState)
 
     End Sub
@@ -447,7 +448,7 @@ Public Class frmContactMaintenance
 
         LibraryMaster.EditMenu.CreateMenu(Me, mnuMain, LibraryMaster.EditMenu.DFLT_EDIT_MENU_POSITION)
 
-        _formState = 0
+        _formState = formState.FORM_LOAD
         formStateHandler(_formState)
         _loading = False
     End Sub
@@ -511,7 +512,7 @@ Public Class frmContactMaintenance
     End Sub
     
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        _formState = 1
+        _formState = formState.EDIT_ClICKED
         formStateHandler(_formState)
     End Sub
 
@@ -535,11 +536,11 @@ Public Class frmContactMaintenance
             Contact.CancelEdit()
             LoadContact(customer.ARDivisionNo, customer.CustomerNo, txtContactCode.Text)
         End If
-        ' Set after the reload, so it replaces the state 4 that LoadContact sets. With no contact
-        ' to go back to, the screen stays in state 0.
+        ' Set after the reload, so it replaces the RECORD_LOAD that LoadContact sets. With no
+        ' contact to go back to, the screen stays in FORM_LOAD.
         If Contact Is Nothing Then Exit Sub
-        _formState = 3
-        formStateHandler(3)
+        _formState = formState.CANCEL_CLICKED
+        formStateHandler(formState.CANCEL_CLICKED)
 
     End Sub
 
@@ -547,8 +548,8 @@ Public Class frmContactMaintenance
         Try
             If MsgBox("Would you like to delete contact " & txtContactCode.Text & "?", MsgBoxStyle.OkCancel, "Information") = MsgBoxResult.Ok Then
                 ContactDatabase.Delete(Contact)
-                _formState = 6
-                formStateHandler(6)
+                _formState = formState.DELETE_CLICKED
+                formStateHandler(formState.DELETE_CLICKED)
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
@@ -569,7 +570,7 @@ Public Class frmContactMaintenance
                 'housekeeping
                 ContactDatabase.Save(Contact, customer)
 
-                _formState = 2
+                _formState = formState.ACCEPT_CLICKED
                 formStateHandler(_formState)
             Else
                 MsgBox(BLLDB.BLLDB.general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
@@ -594,7 +595,7 @@ Public Class frmContactMaintenance
         Try
 
             ' Cancel keeps the edit, so the lookup does not open.
-            If _formState = 1 Then
+            If _formState = formState.EDIT_ClICKED Then
                 If SaveChangeToContact() = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
@@ -623,7 +624,7 @@ Public Class frmContactMaintenance
         Dim rslt As MsgBoxResult = MsgBox("Save any changes to contact " & txtContactCode.Text & "?", MsgBoxStyle.YesNoCancel, "Information")
         If rslt = MsgBoxResult.Yes Then
             btnAccept_Click(btnAccept, Nothing)
-            SaveChangeToContact = IIf(_formState = 2, MsgBoxResult.Yes, MsgBoxResult.Cancel)
+            SaveChangeToContact = IIf(_formState = formState.ACCEPT_CLICKED, MsgBoxResult.Yes, MsgBoxResult.Cancel)
         ElseIf rslt = MsgBoxResult.No Then
             btnCancel_Click(btnCancel, Nothing)
             SaveChangeToContact = MsgBoxResult.No

@@ -36,7 +36,7 @@ Public Class frmCustomerView
     ''' </summary>
     Dim _browseBtnHit As Boolean
     Dim _loading As Boolean
-    Dim _formState As Integer
+    Dim _formState As formState
     ''' <summary>
     ''' The key of the customer on screen as "Division-CustomerNo". It is empty when no customer is
     ''' loaded.
@@ -103,11 +103,11 @@ Public Class frmCustomerView
 
     Private Sub frmCustomerView_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
-            ' When the form comes back after a close (state 10) with no customer loaded, it
+            ' When the form comes back after a close (FORM_CLOSED) with no customer loaded, it
             ' returns to the empty state.
             If Customer Is Nothing Then
-                If _formState = 10 Then
-                    _formState = 0
+                If _formState = formState.FORM_CLOSED Then
+                    _formState = formState.FORM_LOAD
                     formStateHandler(_formState)
                 End If
             End If
@@ -116,8 +116,8 @@ Public Class frmCustomerView
     End Sub
 
     Private Sub frmCustomerView_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' State 10 marks the form as closed for the Activated check.
-        _formState = 10
+        ' FORM_CLOSED marks the form as closed for the Activated check.
+        _formState = formState.FORM_CLOSED
         Try
             ' Unless ClosedByGUI is set, closing this form calls CloseApp.
             If ClosedByGUI = False Then
@@ -174,15 +174,15 @@ Public Class frmCustomerView
     End Sub
 
     ''' <summary>
-    ''' Drives the buttons and read-only state from _formState. Values used here: 0 no customer
-    ''' shown, 4 customer just loaded, 1 editing, 2 after a save, 3 after a cancel, 6 after a delete
-    ''' (fields cleared), 8 adding a new customer. 10 is set only on Closing and is turned back into
-    ''' 0 by Activated. States 1, 2 and 4 read Customer.NewCustomerFlag, so Customer must not be
+    ''' Drives the buttons and read-only state from _formState. FORM_LOAD shows no customer,
+    ''' RECORD_LOAD a customer just loaded; DELETE_CLICKED clears the fields. FORM_CLOSED is set
+    ''' only on Closing and is turned back into FORM_LOAD by Activated. EDIT_ClICKED,
+    ''' ACCEPT_CLICKED and RECORD_LOAD read Customer.NewCustomerFlag, so Customer must not be
     ''' Nothing when they are entered.
     ''' </summary>
-    Private Sub formStateHandler(ByVal state As Integer)
+    Private Sub formStateHandler(ByVal state As formState)
         Select Case state
-            Case 0
+            Case formState.FORM_LOAD
                 btnAccept.Visible = False
                 btnEdit.Visible = True
                 btnEdit.Enabled = False
@@ -192,7 +192,7 @@ Public Class frmCustomerView
                 btnContacts.Enabled = False
 
                 makeReadOnly(True)
-            Case 4
+            Case formState.RECORD_LOAD
                 btnAccept.Visible = False
                 btnEdit.Visible = True
                 If UserRightsDB.AllowEditCustomer = True Then
@@ -210,7 +210,7 @@ Public Class frmCustomerView
                 btnContacts.Enabled = True
 
                 makeReadOnly(True)
-            Case 1
+            Case formState.EDIT_ClICKED
                 btnAccept.Visible = True
                 btnAccept.Enabled = True
                 btnCancel.Visible = True
@@ -225,7 +225,7 @@ Public Class frmCustomerView
                 btnContacts.Enabled = True
 
                 makeReadOnly(False)
-            Case 2
+            Case formState.ACCEPT_CLICKED
                 btnAccept.Visible = False
                 btnCancel.Visible = False
                 btnEdit.Visible = True
@@ -242,7 +242,7 @@ Public Class frmCustomerView
                 btnDelete.Enabled = False
                 btnContacts.Enabled = True
                 makeReadOnly(True)
-            Case 3
+            Case formState.CANCEL_CLICKED
                 btnAccept.Visible = False
                 btnCancel.Visible = False
                 btnEdit.Visible = True
@@ -251,7 +251,7 @@ Public Class frmCustomerView
                 btnDelete.Enabled = False
                 btnContacts.Enabled = True
                 makeReadOnly(True)
-            Case 6
+            Case formState.DELETE_CLICKED
                 btnAccept.Visible = False
                 btnEdit.Visible = True
                 btnEdit.Enabled = False
@@ -262,7 +262,7 @@ Public Class frmCustomerView
 
                 Form_Clean()
                 makeReadOnly(True)
-            Case 8
+            Case formState.ADD_NEW
                 btnAccept.Visible = True
                 btnAccept.Enabled = True
                 btnCancel.Visible = True
@@ -287,8 +287,8 @@ Public Class frmCustomerView
 
             ' Binds and styles the order grid with blank keys before any customer is chosen.
             loadOrder("", "")
-            _formState = 0
-            formStateHandler(0)
+            _formState = formState.FORM_LOAD
+            formStateHandler(formState.FORM_LOAD)
             mnuOrderEntry.Enabled = IIf(UserRightsDB.AddOrdersAllow = True Or UserRightsDB.AddQuotesAllow = True, True, False)
         Catch ex As Exception
             MsgBox(ex.Message & " in form load.", MsgBoxStyle.Critical, "Error")
@@ -359,9 +359,9 @@ Public Class frmCustomerView
         End With
 
         Me.txtPrimaryContact.Text = ""
-        ' State 8 opens the fields for entry but keeps Order, Delete and Contacts disabled until
+        ' ADD_NEW opens the fields for entry but keeps Order, Delete and Contacts disabled until
         ' the record is saved.
-        _formState = 8
+        _formState = formState.ADD_NEW
         formStateHandler(_formState)
     End Sub
 
@@ -401,7 +401,7 @@ Public Class frmCustomerView
             ' This is taken from the Customer field, not from myCustomer. Every caller passes that
             ' same field.
             _oldCustomer = Customer.ARDivisionNo & "-" & Customer.CustomerNo
-            _formState = 4
+            _formState = formState.RECORD_LOAD
             formStateHandler(_formState)
 
             If AutoMemo = True Then
@@ -459,7 +459,7 @@ Public Class frmCustomerView
                 End If
             End With
 
-            _formState = 4
+            _formState = formState.RECORD_LOAD
             formStateHandler(_formState)
 
             _oldCustomer = Customer.ARDivisionNo & "-" & Customer.CustomerNo
@@ -551,7 +551,7 @@ Public Class frmCustomerView
             iplSIP.Enabled = True
             ' SaveChangeCalled stops the save prompt from being raised again by this same handler
             ' while the prompt or the Accept/Cancel it triggers is still running.
-            If _formState = 1 And SaveChangeCalled = False Then
+            If _formState = formState.EDIT_ClICKED And SaveChangeCalled = False Then
                 SaveChangeCalled = True
                 Dim tempResult As MsgBoxResult = SaveChangeToCustomer()
                 SaveChangeCalled = False
@@ -581,9 +581,9 @@ Public Class frmCustomerView
                             LoadCustomerByKey(_Division, _CustomerNo)
                             loadOrder(_Division, _CustomerNo)
                         Else
-                            ' While editing (state 1), an unknown number only puts the previous
+                            ' While editing (EDIT_ClICKED), an unknown number only puts the previous
                             ' number back in the box. The record being edited is kept.
-                            If _formState <> 1 Then
+                            If _formState <> formState.EDIT_ClICKED Then
                                 If UserRightsDB.AllowAddNewCustomer = True Then
                                     If MsgBox("The customer " & txtCustomerNo.Text & " was not found. Would you like to add this New Customer?", MsgBoxStyle.OkCancel, "Information") = MsgBoxResult.Ok Then
                                         ' Without division rights every new customer goes into
@@ -603,7 +603,7 @@ Public Class frmCustomerView
                         End If
                     Else
                         ' A blank division or number clears the form and leaves no customer
-                        ' selected (state 0).
+                        ' selected (FORM_LOAD).
                         _oldCustomer = ""
                         LoadPreviousCustomer(_oldCustomer, True)
                     End If
@@ -654,7 +654,7 @@ Public Class frmCustomerView
         ' browse callers then stay on the current record.
         If tempResult = MsgBoxResult.Yes Then
             btnAccept_Click(btnAccept, Nothing)
-            SaveChangeToCustomer = IIf(_formState = 2, MsgBoxResult.Yes, MsgBoxResult.Cancel)
+            SaveChangeToCustomer = IIf(_formState = formState.ACCEPT_CLICKED, MsgBoxResult.Yes, MsgBoxResult.Cancel)
         ElseIf tempResult = MsgBoxResult.No Then
             btnCancel_Click(btnCancel, Nothing)
             SaveChangeToCustomer = MsgBoxResult.No
@@ -669,9 +669,9 @@ Public Class frmCustomerView
             ' loaded record writes into the box. The Finally block resets it even when loading
             ' fails.
             _browseBtnHit = True
-            ' States 1 and 8 hold unsaved edits, so moving to another record is allowed only after
-            ' Yes or No.
-            If _formState = 1 Or _formState = 8 Then
+            ' EDIT_ClICKED and ADD_NEW hold unsaved edits, so moving to another record is allowed
+            ' only after Yes or No.
+            If _formState = formState.EDIT_ClICKED Or _formState = formState.ADD_NEW Then
                 Dim tempResult As MsgBoxResult = SaveChangeToCustomer()
                 If tempResult = MsgBoxResult.Yes Or tempResult = MsgBoxResult.No Then
                     Customer = customerDB.FirstCustomer
@@ -694,7 +694,7 @@ Public Class frmCustomerView
     Private Sub btnPrevRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevRec.Click
         Try
             _browseBtnHit = True
-            If _formState = 1 Or _formState = 8 Then
+            If _formState = formState.EDIT_ClICKED Or _formState = formState.ADD_NEW Then
                 Dim tempResult As MsgBoxResult = SaveChangeToCustomer()
                 If tempResult = MsgBoxResult.Yes Or tempResult = MsgBoxResult.No Then
                     Customer = customerDB.PreviousCustomer(Customer.ARDivisionNo, Customer.CustomerNo)
@@ -723,7 +723,7 @@ Public Class frmCustomerView
     Private Sub btnNextRec_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNextRec.Click
         Try
             _browseBtnHit = True
-            If _formState = 1 Or _formState = 8 Then
+            If _formState = formState.EDIT_ClICKED Or _formState = formState.ADD_NEW Then
                 Dim tempResult As MsgBoxResult = SaveChangeToCustomer()
                 If tempResult = MsgBoxResult.Yes Or tempResult = MsgBoxResult.No Then
                     Customer = customerDB.NextCustomer(Customer.ARDivisionNo, Customer.CustomerNo)
@@ -750,7 +750,7 @@ Public Class frmCustomerView
     Private Sub btnLastRec_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLastRec.Click
         Try
             _browseBtnHit = True
-            If _formState = 1 Or _formState = 8 Then
+            If _formState = formState.EDIT_ClICKED Or _formState = formState.ADD_NEW Then
                 Dim tempResult As MsgBoxResult = SaveChangeToCustomer()
                 If tempResult = MsgBoxResult.Yes Or tempResult = MsgBoxResult.No Then
                     Customer = customerDB.LastCustomer
@@ -808,7 +808,7 @@ Public Class frmCustomerView
     Private Sub btnLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLookup.Click
         Try
             ' Cancel keeps the edit, so the lookup does not open.
-            If _formState = 1 Then
+            If _formState = formState.EDIT_ClICKED Then
                 If SaveChangeToCustomer() = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
@@ -887,7 +887,7 @@ Public Class frmCustomerView
             SaveToCustomerFromGUI(Customer)
             If customerDB.IsValid(Customer) = True Then
                 customerDB.Save(Customer)
-                _formState = 2
+                _formState = formState.ACCEPT_CLICKED
                 formStateHandler(_formState)
             Else
                 MsgBox(general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
@@ -905,7 +905,7 @@ Public Class frmCustomerView
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        _formState = 1
+        _formState = formState.EDIT_ClICKED
         formStateHandler(_formState)
     End Sub
 
@@ -920,9 +920,9 @@ Public Class frmCustomerView
             ' first loaded.
             LoadCustomer(Customer, False)
         End If
-        ' With no customer to go back to, the screen stays in state 0.
+        ' With no customer to go back to, the screen stays in FORM_LOAD.
         If Customer Is Nothing Then Exit Sub
-        _formState = 3
+        _formState = formState.CANCEL_CLICKED
         formStateHandler(_formState)
     End Sub
 
@@ -935,8 +935,8 @@ Public Class frmCustomerView
 
             If MsgBox("Would you like to delete Customer " & cstDeleteNo & "?", MsgBoxStyle.OkCancel, "Information") = MsgBoxResult.Ok Then
                 customerDB.Delete(Customer)
-                _formState = 6
-                formStateHandler(6)
+                _formState = formState.DELETE_CLICKED
+                formStateHandler(formState.DELETE_CLICKED)
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
@@ -945,7 +945,7 @@ Public Class frmCustomerView
 
     Private Sub btnContactLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnContactLookup.Click
         Try
-            If _formState = 1 Then
+            If _formState = formState.EDIT_ClICKED Then
                 If frmContactLookup Is Nothing Then
                     frmContactLookup = New LibraryMaster.Lookup
                 End If
@@ -985,11 +985,11 @@ Public Class frmCustomerView
 
     Private Sub LoadPreviousCustomer(ByVal previousCustomer As String, ByVal DivisionOn As Boolean)
         ' An empty key means there is no previous customer, so the form is cleared and returns to
-        ' state 0.
+        ' FORM_LOAD.
         If previousCustomer = "" Then
             Form_Clean()
             Customer = Nothing
-            _formState = 0
+            _formState = formState.FORM_LOAD
             formStateHandler(_formState)
         Else
             _Division = ""
@@ -1050,7 +1050,7 @@ Public Class frmCustomerView
     Private Sub txtPrimaryContact_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrimaryContact.TextChanged
         If _loading = False Then
             ' The lookup result goes straight into the row, outside SaveToCustomerFromGUI.
-            ' Customer must be set, which state 1 requires before the contact lookup can open.
+            ' Customer must be set, which EDIT_ClICKED requires before the contact lookup can open.
             Customer.ContactCode = txtPrimaryContact.Text
         End If
     End Sub
@@ -1076,7 +1076,7 @@ Public Class frmCustomerView
     Private Sub txtCustomerName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCustomerName.GotFocus
         ' The keyboard opens for the name only while editing a customer flagged new. That matches
         ' when makeReadOnly leaves the name writable.
-        If _formState = 1 Then
+        If _formState = formState.EDIT_ClICKED Then
             If Customer.NewCustomerFlag = "Y" Then
                 iplSIP.Enabled = True
             Else

@@ -13,7 +13,7 @@ Public Class frmMemo
     Dim _Memo As AR_CustomerMemo.AR_CustomerMemoDataSetRow
     Dim _AutoMemo As AR_CustomerMemo.AR_CustomerMemoDataSetRow = Nothing
 
-    Dim _formState As Integer
+    Dim _formState As formState
     Dim _Loading As Boolean
     Dim MemoHeight As Integer
     Dim ButtonTop As Integer
@@ -74,13 +74,13 @@ Public Class frmMemo
             LibraryMaster.EditMenu.CreateMenu(Me, mnuMain, LibraryMaster.EditMenu.DFLT_EDIT_MENU_POSITION)
 
             If _AutoMemo Is Nothing Then
-                _formState = 0
+                _formState = formState.FORM_LOAD
                 formStateHandler(_formState)
             Else
-                ' LoadMemo ends in state 4, so state 9 must be applied after it to give the
-                ' read-only popup.
+                ' LoadMemo ends in RECORD_LOAD, so RECORD_READONLY must be applied after it to give
+                ' the read-only popup.
                 LoadMemo(_AutoMemo.ARDivisionNo, _AutoMemo.CustomerNo, _AutoMemo.MemoCode)
-                _formState = 9
+                _formState = formState.RECORD_READONLY
                 formStateHandler(_formState)
             End If
         Catch ex As Exception
@@ -91,8 +91,8 @@ Public Class frmMemo
     End Sub
 
     Private Sub frmMemo_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Marks the form as closing; formStateHandler has no case for 10.
-        _formState = 10
+        ' Marks the form as closing; formStateHandler has no case for FORM_CLOSED.
+        _formState = formState.FORM_CLOSED
         Try
             ' CloseApp runs only when the close did not come through the GUI. Errors are ignored
             ' so closing always goes on.
@@ -257,7 +257,7 @@ Public Class frmMemo
                 ' The saved row is released and the form returns to read-only with Accept and
                 ' Cancel disabled.
                 _Memo = Nothing
-                _formState = 2
+                _formState = formState.ACCEPT_CLICKED
                 formStateHandler(_formState)
 
             Else
@@ -295,8 +295,8 @@ Public Class frmMemo
         Form_Clean()
 
         _Memo = Nothing
-        _formState = 3
-        formStateHandler(3)
+        _formState = formState.CANCEL_CLICKED
+        formStateHandler(formState.CANCEL_CLICKED)
     End Sub
 
     Private Sub btnOkay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOkay.Click
@@ -345,8 +345,8 @@ Public Class frmMemo
 
 #Region "Methods"
     ''' <summary>
-    ''' Fills the fields with _Loading set and ends in state 4. _Loading is always False afterwards,
-    ''' even if the caller had set it.
+    ''' Fills the fields with _Loading set and ends in RECORD_LOAD. _Loading is always False
+    ''' afterwards, even if the caller had set it.
     ''' </summary>
     Private Sub LoadMemo(ByVal division As String, ByVal CustomerNo As String, ByVal memo As String)
 
@@ -364,7 +364,7 @@ Public Class frmMemo
                 MemoDatePicker.Text = translateFromMASDate(.MemoDate, DateFormat.SHORT_DATE)
             End With
 
-            _formState = 4
+            _formState = formState.RECORD_LOAD
             formStateHandler(_formState)
 
         Catch ex As Exception
@@ -421,14 +421,15 @@ Public Class frmMemo
     End Sub
 
     ''' <summary>
-    ''' States: 0 empty, 2 after save, 3 after cancel, 4 memo loaded, 8 new memo, 9 read-only popup.
-    ''' MemoRight "2" may edit, "3" may only look up and view, any other value may only view. States
-    ''' 2, 3 and 8 do not consult MemoRight.
+    ''' FORM_LOAD is the empty form, RECORD_LOAD a memo loaded, ADD_NEW a new memo and
+    ''' RECORD_READONLY the read-only popup. MemoRight "2" may edit, "3" may only look up and view,
+    ''' any other value may only view. ACCEPT_CLICKED, CANCEL_CLICKED and ADD_NEW do not consult
+    ''' MemoRight.
     ''' </summary>
-    Private Sub formStateHandler(ByVal state As Integer)
+    Private Sub formStateHandler(ByVal state As formState)
 
         Select Case state
-            Case 0
+            Case formState.FORM_LOAD
 
                 If UserRightsDB.MemoRight = "2" Then
                     Me.btnAccept.Visible = True
@@ -477,7 +478,7 @@ Public Class frmMemo
 
                 makeReadOnly(True)
 
-            Case 4
+            Case formState.RECORD_LOAD
                 If UserRightsDB.MemoRight = "2" Then
                     Me.btnAccept.Visible = True
                     Me.btnAccept.Enabled = True
@@ -522,7 +523,7 @@ Public Class frmMemo
 
                 makeReadOnly(False)
 
-            Case 2, 3
+            Case formState.ACCEPT_CLICKED, formState.CANCEL_CLICKED
                 Me.btnAccept.Visible = True
                 Me.btnAccept.Enabled = False
                 Me.btnCancel.Visible = True
@@ -541,7 +542,7 @@ Public Class frmMemo
 
                 makeReadOnly(True)
 
-            Case 8
+            Case formState.ADD_NEW
                 Me.btnAccept.Visible = True
                 Me.btnAccept.Enabled = True
                 Me.btnCancel.Visible = True
@@ -560,7 +561,7 @@ Public Class frmMemo
 
                 makeReadOnly(False)
 
-            Case 9
+            Case formState.RECORD_READONLY
                 Me.btnAccept.Visible = False
                 Me.btnAccept.Enabled = False
                 Me.btnCancel.Visible = False
@@ -630,19 +631,19 @@ Public Class frmMemo
             .AAAAAAAAAAAAAAAAAAAAAAAAA = .ARDivisionNo & general.Pad(.CustomerNo, 7, general.PadLocation.epadright, " ") & general.Pad(MemoCode, 10, general.PadLocation.epadright, " ") & .SeqNo
         End With
 
-        _formState = 8
+        _formState = formState.ADD_NEW
         formStateHandler(_formState)
 
     End Sub
 
     ''' <summary>
-    ''' Back to the empty state 0.
+    ''' Back to the empty state, FORM_LOAD.
     ''' </summary>
     Private Sub CleanMemo()
         Form_Clean()
 
         _Memo = Nothing
-        _formState = 0
+        _formState = formState.FORM_LOAD
         formStateHandler(_formState)
     End Sub
     Public Sub Form_Clean()
