@@ -893,12 +893,12 @@ Public Class frmCustomerView
                 MsgBox(general.ErrMsg, MsgBoxStyle.Information, "Invalid fields")
                 ' Failed validation rolls a stored row back, but the typed text stays on screen. A
                 ' new row is kept as it is: rejecting it would take it out of its table.
-                If CType(Customer, DataRow).RowState <> DataRowState.Added Then CType(Customer, DataRow).RejectChanges()
+                If Customer.RowState <> DataRowState.Added Then Customer.RejectChanges()
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
             Try
-                CType(Customer, DataRow).RejectChanges()
+                Customer.RejectChanges()
             Catch exp As Exception
             End Try
         End Try
@@ -912,10 +912,10 @@ Public Class frmCustomerView
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' A row still in Added state was never saved, so cancelling brings back the customer that
         ' was shown before it.
-        If CType(Customer, DataRow).RowState = DataRowState.Added Then
+        If Customer.RowState = DataRowState.Added Then
             LoadPreviousCustomer(_oldCustomer, True)
         Else
-            CType(Customer, DataRow).CancelEdit()
+            Customer.CancelEdit()
             ' False skips the automatic memos, which were already shown when this customer was
             ' first loaded.
             LoadCustomer(Customer, False)
