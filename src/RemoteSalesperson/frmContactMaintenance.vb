@@ -319,9 +319,9 @@ Public Class frmContactMaintenance
                 'If from the lookup find the value 
                 If Not (frmContactLookup Is Nothing) Then
                     If Not (frmContactLookup.SelectedRecID = "") Then
-                        Dim myvendor As String = frmContactLookup.SelectedRecID
+                        Dim contactCode As String = frmContactLookup.SelectedRecID
 
-                        LoadContact(customer.ARDivisionNo, customer.CustomerNo, myvendor)
+                        LoadContact(customer.ARDivisionNo, customer.CustomerNo, contactCode)
                         frmContactLookup.SelectedRecID = ""
                     Else
                         maskContactCode()
