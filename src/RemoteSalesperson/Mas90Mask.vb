@@ -44,8 +44,8 @@ CheckAutoDecimal:
         ' This function prevents the user from typing in any invalid characters
         ' throughout the loading of the form.  The script of the 'KeyPress' event
         ' only launches the invalid input messages upon the form's final cleanup.
-        Dim DecimalPlace, curr_char, DecString, tempString As String
-        Dim WholeNum As Integer
+        Dim WholeString, curr_char, DecString, tempString As String
+        Dim intPeriodLocation As Integer
         Dim i, intCursorLoc As Integer
         Dim LngIteration, dblNumber As Decimal
 
@@ -67,31 +67,31 @@ CheckAutoDecimal:
         End If
 
         ' This is the 1-based position of the first ".", or 0 when there is none.
-        WholeNum = InStr(tempString, ".")
+        intPeriodLocation = InStr(tempString, ".")
 
         'check to see if there is a decimal in the number and how many decimals
         gVerify_Change = True
 
-        If WholeNum > 0 Then
+        If intPeriodLocation > 0 Then
             ' A second "." makes the entry invalid.
-            If InStr(WholeNum + 1, tempString, ".") > WholeNum Then
+            If InStr(intPeriodLocation + 1, tempString, ".") > intPeriodLocation Then
                 gVerify_Change = False
             End If
             ' For example, with After 2, "12.345" splits into "12" and "345", and three decimals
             ' exceed the limit.
-            DecimalPlace = Left(tempString, WholeNum - 1)
-            DecString = Right(tempString, Len(tempString) - WholeNum)
+            WholeString = Left(tempString, intPeriodLocation - 1)
+            DecString = Right(tempString, Len(tempString) - intPeriodLocation)
             If Len(DecString) > gintAfter Then gVerify_Change = False
         Else
-            DecimalPlace = tempString
+            WholeString = tempString
         End If
 
-        If Len(DecimalPlace) > gintBefore Then gVerify_Change = False
+        If Len(WholeString) > gintBefore Then gVerify_Change = False
 
         If gbolPadZeroes Then tempString = PadZeroes(tempString)
         ' i counts the zeros padding put in front, which move the point as many places right.
         i = Len(tempString) - Len(tbox.Text)
-        If WholeNum > 0 Then WholeNum = WholeNum + i
+        If intPeriodLocation > 0 Then intPeriodLocation = intPeriodLocation + i
         ' Cycling through each character.
         ' Checking to make sure only numbers are entered.
 
@@ -105,9 +105,9 @@ CheckAutoDecimal:
             dblNumber = CDec(Mid(tempString, LngIteration, 1))
             curr_char = CStr(dblNumber)
 
-            If Err.Number = 13 And Not LngIteration = WholeNum And Not (LngIteration = i + 1 And gbolAllowNegative And Mid(tempString, LngIteration, 1) = "-") Then
+            If Err.Number = 13 And Not LngIteration = intPeriodLocation And Not (LngIteration = i + 1 And gbolAllowNegative And Mid(tempString, LngIteration, 1) = "-") Then
                 tempString = Mid(tempString, 1, LngIteration - 1) & Mid(tempString, LngIteration + 1)
-                If LngIteration <= WholeNum Then WholeNum = WholeNum - 1
+                If LngIteration <= intPeriodLocation Then intPeriodLocation = intPeriodLocation - 1
                 gVerify_Change = False
                 Err.Clear()
             Else
@@ -117,16 +117,16 @@ CheckAutoDecimal:
         End While
         ' The padding is taken off again, so the text and positions below are the box's.
         tempString = Mid(tempString, i + 1)
-        If WholeNum > 0 Then WholeNum = WholeNum - i
+        If intPeriodLocation > 0 Then intPeriodLocation = intPeriodLocation - i
 
         intCursorLoc = tbox.SelectionStart()
         If gVerify_Change Then
-            If WholeNum > 0 Then
+            If intPeriodLocation > 0 Then
                 ' Rebuild the string as a whole number with decimal places
-                tempString = DecimalPlace & "." & DecString
+                tempString = WholeString & "." & DecString
             Else
                 ' Rebuild the string as a whole number without decimal places
-                tempString = DecimalPlace
+                tempString = WholeString
             End If
         Else
             ' On invalid input the character just typed is removed, unless the loop above already
@@ -137,7 +137,7 @@ CheckAutoDecimal:
                 ' A character was entered at the end of the string.  Take off the last character
                 tempString = Mid(tempString, 1, Len(tempString) - 1)
             Else
-                If intCursorLoc <> WholeNum - 1 Then
+                If intCursorLoc <> intPeriodLocation - 1 Then
                     ' An invalid character was entered in the middle of the string.  Take out the extra character
                     tempString = Mid(tempString, 1, tbox.SelectionStart - 1) & Mid(tempString, tbox.SelectionStart + 1)
                 Else
