@@ -260,7 +260,7 @@ Public Class frmContactMaintenance
             iplSIP.Enabled = True
             If _formState = formState.EDIT_ClICKED And Not SaveChangeCalled Then
                 SaveChangeCalled = True
-                Dim rslt As MsgBoxResult = SaveChangeToContact()
+                SaveChangeToContact()
                 SaveChangeCalled = False
             End If
 

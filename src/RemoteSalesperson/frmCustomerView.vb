@@ -553,7 +553,7 @@ Public Class frmCustomerView
             ' while the prompt or the Accept/Cancel it triggers is still running.
             If _formState = formState.EDIT_ClICKED And SaveChangeCalled = False Then
                 SaveChangeCalled = True
-                Dim tempResult As MsgBoxResult = SaveChangeToCustomer()
+                SaveChangeToCustomer()
                 SaveChangeCalled = False
             End If
         Else

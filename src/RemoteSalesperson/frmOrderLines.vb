@@ -1481,7 +1481,6 @@ Public Class frmOrderLines
     ''' </summary>
     Private Function GetItemPrice() As Decimal
         Dim curPrice As Decimal
-        Dim curTemp As Decimal
         Dim lngQty As Decimal
         Dim item As Schemas.CI_Item.CI_ItemDataSetRow
         Dim PriceDB As New BLLDB.BLLDB.ItemPriceDB(Database.dbConnection, Main.COMPANY)
@@ -1493,8 +1492,7 @@ Public Class frmOrderLines
             With _SOline
                 item = _CIItemDB.GetItem(.ItemCode)
 
-                curTemp = PriceDB.CalculateItemPrice(.ItemCode, _SOHeader.ARDivisionNo, _SOHeader.CustomerNo, .PriceLevel, .UMConvFactor, .QuantityOrdered, _SOHeader.OrderDate, "", foundType)
-                Return curTemp
+                Return PriceDB.CalculateItemPrice(.ItemCode, _SOHeader.ARDivisionNo, _SOHeader.CustomerNo, .PriceLevel, .UMConvFactor, .QuantityOrdered, _SOHeader.OrderDate, "", foundType)
             End With
         Catch 'ignore the error
             Return txtPrice.Text
